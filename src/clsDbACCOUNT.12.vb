@@ -265,7 +265,7 @@ Partial Friend NotInheritable Class clsDbACCOUNT
     ''' pending local transaction unless that transaction is passed here. Nothing is accepted only
     ''' when none is pending.
     ''' </summary>
-    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDbACCOUNT.clsDrACCOUNT
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDbACCOUNT.clsDrACCOUNT
 
         ' Stays Nothing when no row matches, so callers must test for Nothing rather than expect
         ' an exception.
@@ -311,7 +311,7 @@ Partial Friend NotInheritable Class clsDbACCOUNT
     ''' Every parameter is an exact match, strings included, and all are ANDed together. With no
     ''' parameters this behaves like the overload above.
     ''' </summary>
-    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDbACCOUNT.clsDrACCOUNT
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDbACCOUNT.clsDrACCOUNT
 
         Dim drACCOUNT As clsDbACCOUNT.clsDrACCOUNT = Nothing
 

@@ -11,7 +11,7 @@ Partial Friend NotInheritable Class clsDbACCOUNT
     ''' values become equality filters, and the result is sorted by strOrderBy. If nothing matches,
     ''' the result is an empty data set rather than Nothing.
     ''' </summary>
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsACCOUNT
+    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsACCOUNT
         Try
             Dim strSQL As String
             Dim spParam As SqlParameter

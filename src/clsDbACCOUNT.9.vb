@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsDbACCOUNT
     ' Uses "LIKE" logic for parameters with a string value
     ' Will throw ApplicationException for parameter names without a leading '@'
 
-    Friend Shared Overloads Function GetDataSetLike(ParamArray aspParams() As SqlParameter) As clsDsACCOUNT
+    Friend Shared Function GetDataSetLike(ParamArray aspParams() As SqlParameter) As clsDsACCOUNT
         ' Every failure inside comes out as an ApplicationException wrapping the cause, including
         ' the missing '@' check. The only exception is ThreadAbortException, which passes through
         ' unchanged.
@@ -668,7 +668,7 @@ Partial Friend NotInheritable Class clsDbACCOUNT
     ' data for the rows identified by the supplied Params
     ' Uses "LIKE" logic for parameters with a string value
 
-    Friend Shared Function GetRecordLike(ParamArray aspParams() As SqlParameter) As clsDsACCOUNT
+    Friend Overloads Shared Function GetRecordLike(ParamArray aspParams() As SqlParameter) As clsDsACCOUNT
         ' Builds the same statement and follows the same LIKE and = rules as GetDataSetLike.
         ' Errors are wrapped in the same way.
         Try
@@ -830,7 +830,7 @@ Partial Friend NotInheritable Class clsDbACCOUNT
     ' containing the first row of ACCOUNT table data, or Nothing if the table is empty,
     ' using the supplied open connection
 
-    Friend Shared Overloads Function GetDataRow(scConnection As SqlConnection) As clsDbACCOUNT.clsDrACCOUNT
+    Friend Shared Function GetDataRow(scConnection As SqlConnection) As clsDbACCOUNT.clsDrACCOUNT
         ' Starts as Nothing so that an empty result returns Nothing. On any error the Catch throws
         ' instead, so no row is returned.
         GetDataRow = Nothing

@@ -514,6 +514,7 @@ Partial Friend NotInheritable Class clsDbBRANCH
 #End Region
 
 	' Accepts only a list of column names or positions, each optionally followed by ASC or DESC.
+#If False Then ' Left out: clsDbBRANCH.2.vb has the fuller CheckOrderBy Function, which these calls use.
 	Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
 		' Each term is one column name, optionally in square brackets, or a select-list
 		' position such as 2, followed optionally by ASC or DESC. IgnoreCase lets "desc"
@@ -527,5 +528,6 @@ Partial Friend NotInheritable Class clsDbBRANCH
 			Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 		End If
 	End Sub
+#End If
 
 End Class

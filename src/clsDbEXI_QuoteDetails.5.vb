@@ -37,7 +37,7 @@ Partial Friend NotInheritable Class clsDbEXI_QuoteDetails
     ''' <summary>
     ''' GetDataSetLike
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, _
         ByVal ParamArray aspParams() As SqlParameter) As clsDsEXI_QuoteDetails
         ' Builds one condition per parameter and joins them with AND. A String value is compared
         ' with LIKE, so the caller supplies any % or _ wildcards. Any other value type is compared
@@ -103,7 +103,7 @@ Partial Friend NotInheritable Class clsDbEXI_QuoteDetails
     ''' <summary>
     ''' GetDataSetLikeSort
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal ParamArray aspParams() As SqlParameter) As clsDsEXI_QuoteDetails
         ' Uses the same LIKE-or-= filter building as GetDataSetLike, followed by an ORDER BY that
@@ -159,7 +159,7 @@ Partial Friend NotInheritable Class clsDbEXI_QuoteDetails
     ''' <summary>
     ''' GetDataSet
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
         ByVal guidRecordID As Guid) As clsDsEXI_QuoteDetails
         ' Returns a data set holding the rows whose RecordID equals the given Guid. An unmatched
         ' Guid gives an empty table, not an error.
@@ -192,7 +192,7 @@ Partial Friend NotInheritable Class clsDbEXI_QuoteDetails
     ''' <summary>
     ''' GetDataSetSort
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal guidRecordID As Guid) As clsDsEXI_QuoteDetails
         ' The ORDER BY is still required and validated, even though the filter is a single
@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class clsDbEXI_QuoteDetails
     ''' <summary>
     ''' GetRecord
     ''' </summary>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, _
         ByVal guidRecordID As Guid) As clsDsEXI_QuoteDetails
         Try
 
@@ -257,7 +257,7 @@ Partial Friend NotInheritable Class clsDbEXI_QuoteDetails
     ''' <summary>
     ''' GetRecord
     ''' </summary>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, _
        ByVal ParamArray aspParams() As SqlParameter) As clsDsEXI_QuoteDetails
         ' Unlike the Like variants, every value is compared with =, strings included, so % and _
         ' in a string match only themselves. With no parameters every row is returned.
@@ -304,7 +304,7 @@ Partial Friend NotInheritable Class clsDbEXI_QuoteDetails
     ''' <summary>
     ''' GetRecordLike
     ''' </summary>
-    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, _
         ByVal ParamArray aspParams() As SqlParameter) As clsDsEXI_QuoteDetails
         ' Uses the same LIKE-or-= filter as GetDataSetLike, so a String value is treated as a
         ' pattern.
@@ -356,7 +356,7 @@ Partial Friend NotInheritable Class clsDbEXI_QuoteDetails
     ''' <summary>
     ''' GetDataRow
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction) As clsDbEXI_QuoteDetails.clsDrEXI_QuoteDetails
         ' With no filter and no ORDER BY, the row returned is whichever the server sends first,
         ' and SQL does not define that order. The result is Nothing when the table is empty.
@@ -400,7 +400,7 @@ Partial Friend NotInheritable Class clsDbEXI_QuoteDetails
     ''' <summary>
     ''' GetDataRow
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal ParamArray aspParams() As SqlParameter) As clsDbEXI_QuoteDetails.clsDrEXI_QuoteDetails
         ' Every value is compared with =, strings included. If several rows match, only one is
@@ -454,7 +454,7 @@ Partial Friend NotInheritable Class clsDbEXI_QuoteDetails
     ''' <summary>
     ''' GetDataRowLike
     ''' </summary>
-    Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal ParamArray aspParams() As SqlParameter) As clsDbEXI_QuoteDetails.clsDrEXI_QuoteDetails
         ' String values use LIKE, so a pattern that matches several rows still yields only one, in
@@ -513,7 +513,7 @@ Partial Friend NotInheritable Class clsDbEXI_QuoteDetails
     ''' <summary>
     ''' GetDataRow
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal guidRecordID As Guid) As clsDbEXI_QuoteDetails.clsDrEXI_QuoteDetails
         ' The result is Nothing when no row has this RecordID.
@@ -552,7 +552,7 @@ Partial Friend NotInheritable Class clsDbEXI_QuoteDetails
     ''' <summary>
     ''' GetDataTable
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction) As clsDbEXI_QuoteDetails.clsDtEXI_QuoteDetails
         ' Returns every row of the table, unsorted, read inside the given transaction when one is
         ' passed.
@@ -583,7 +583,7 @@ Partial Friend NotInheritable Class clsDbEXI_QuoteDetails
     ''' <summary>
     ''' GetDataTableSort
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction) As clsDbEXI_QuoteDetails.clsDtEXI_QuoteDetails
         ' The sort is validated before the query runs, so an empty or unknown sort string throws
@@ -615,7 +615,7 @@ Partial Friend NotInheritable Class clsDbEXI_QuoteDetails
     ''' <summary>
     ''' GetDataTable
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal ParamArray aspParams() As SqlParameter) As clsDbEXI_QuoteDetails.clsDtEXI_QuoteDetails
         ' Every value is compared with =, strings included. With no parameters every row is
@@ -663,7 +663,7 @@ Partial Friend NotInheritable Class clsDbEXI_QuoteDetails
     ''' <summary>
     ''' GetDataTableSort
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal ParamArray aspParams() As SqlParameter) As clsDbEXI_QuoteDetails.clsDtEXI_QuoteDetails

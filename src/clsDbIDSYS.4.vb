@@ -5,7 +5,7 @@ Partial Friend NotInheritable Class clsDbIDSYS
     ''' <summary>
     ''' Update existing record data in table "IDSYS"
     ''' </summary>
-    Friend Shared Sub Update(ByVal intRECNUM As Integer,
+    Friend Overloads Shared Sub Update(ByVal intRECNUM As Integer,
             ByVal intPRODUCT_ID As Integer,
             ByVal intPROMOH_ID As Integer,
             ByVal intPRODGRP_ID As Integer,
@@ -245,7 +245,7 @@ Partial Friend NotInheritable Class clsDbIDSYS
     ''' Update existing record data in table "IDSYS".
     ''' Parameter names must match the table's column names after prefixing them with the "@" sign.
     ''' </summary>
-    Friend Shared Sub Update(ByVal ParamArray aspParams() As SqlParameter)
+    Friend Overloads Shared Sub Update(ByVal ParamArray aspParams() As SqlParameter)
 
         Try
             ' Column = Parameter

@@ -4,7 +4,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
     ''' Writes every column from the arguments in one statement. Strings go as Char and amounts as
     ''' Decimal, and their size is taken from each value.
     ''' </summary>
-    Friend Overloads Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
+    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
                          ByVal intRECNUM As Integer, _
                          ByVal intCOMPANY_ID As Integer, _
                          ByVal intBRANCH_ID As Integer, _
@@ -179,7 +179,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
 
     End Sub
 
-    Friend Overloads Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
 
         Dim strSQL As String
         Dim aslstAssignments As New List(Of String)
@@ -218,7 +218,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
     ''' <summary>
     ''' Reads the whole table and keeps only its first row. Returns Nothing when the table is empty.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow() As clsDrPRODDTL
+    Friend Shared Function GetDataRow() As clsDrPRODDTL
 
         Dim drPRODDTL As clsDrPRODDTL = Nothing
         Try
@@ -262,7 +262,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
     ''' Returns the first row where every parameter's column equals its value, or Nothing if none
     ''' match.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrPRODDTL
+    Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrPRODDTL
 
         Dim drPRODDTL As clsDrPRODDTL = Nothing
         Try

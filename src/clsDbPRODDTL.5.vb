@@ -377,7 +377,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
 	''' Returns the first row that matches, with LIKE for String values and "=" for everything
 	''' else, or Nothing when no row matches.
 	''' </summary>
-	Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrPRODDTL
+	Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrPRODDTL
 		GetDataRowLike = Nothing
 		Try
 			Dim sbCommandText As String
@@ -473,7 +473,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
 	''' Fills a new typed table with every PRODDTL row, on the caller's connection, with no
 	''' filter.
 	''' </summary>
-	Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection) As clsDtPRODDTL
+	Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection) As clsDtPRODDTL
 		Try
 			Dim sbCommandText As String
 
@@ -611,7 +611,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
 	''' Returns every row that matches all parameters by equality. With no parameters, it
 	''' returns the whole table.
 	''' </summary>
-	Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtPRODDTL
+	Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtPRODDTL
 		Try
 			Dim sbCommandText As String
 			Dim aspParam As SqlParameter

@@ -46,7 +46,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
 	''' refuses to add a parameter that already belongs to another command, so build new ones for
 	''' every call.
 	''' </summary>
-	Overloads Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
+	Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
 												ByVal stTransaction As SqlClient.SqlTransaction, _
 												ByVal ParamArray aspParams As SqlClient.SqlParameter()) _
 												As clsDrPRODDTL
@@ -259,7 +259,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
 	''' The sort is checked before the command is built, so a bad sort list fails without reaching
 	''' the database. The error still arrives wrapped by the Catch below.
 	''' </summary>
-	Overloads Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
 													  ByVal scConnection As SqlClient.SqlConnection, _
 													  ByVal stTransaction As SqlClient.SqlTransaction) _
 													  As clsDtPRODDTL
@@ -378,7 +378,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
 	''' ORDER BY has to follow WHERE in the statement, so the sort is appended only after the filter
 	''' has been added.
 	''' </summary>
-	Overloads Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
 													  ByVal scConnection As SqlClient.SqlConnection, _
 													  ByVal stTransaction As SqlClient.SqlTransaction, _
 													  ByVal ParamArray aspParams As SqlClient.SqlParameter()) _
@@ -452,7 +452,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
 	''' All matching rows, with LIKE for String values and "=" for everything else, as in
 	''' GetDataRowLike.
 	''' </summary>
-	Overloads Friend Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, _
+	Friend Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, _
 													  ByVal stTransaction As SqlClient.SqlTransaction, _
 													  ByVal ParamArray aspParams As SqlClient.SqlParameter()) _
 													  As clsDtPRODDTL
@@ -526,7 +526,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
 	''' <summary>
 	''' GetDataTableLike with a checked ORDER BY appended after the WHERE clause.
 	''' </summary>
-	Overloads Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, _
+	Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, _
 														  ByVal scConnection As SqlClient.SqlConnection, _
 														  ByVal stTransaction As SqlClient.SqlTransaction, _
 														  ByVal ParamArray aspParams As SqlClient.SqlParameter()) _
@@ -605,7 +605,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
 	''' Fills the data set's table named "PRODDTL". If the set has no table with that name, Fill
 	''' adds a new one instead of using a typed table.
 	''' </summary>
-	Overloads Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
+	Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
 												ByVal stTransaction As SqlClient.SqlTransaction) _
 												As clsDsPRODDTL
 
@@ -653,7 +653,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
 	''' Whole table into the data set, sorted by the checked list. There is no overload that filters
 	''' a data set.
 	''' </summary>
-	Overloads Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
 													ByVal scConnection As SqlClient.SqlConnection, _
 													ByVal stTransaction As SqlClient.SqlTransaction) _
 													As clsDsPRODDTL

@@ -147,7 +147,7 @@ Partial Friend NotInheritable Class clsDbPRODUCT
     ''' </summary>
     ''' <returns>Return PRODUCT data set.</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDsPRODUCT
+    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDsPRODUCT
         ' There is no filter here, so every PRODUCT row is loaded into memory.
         Try
             'Initialise query string
@@ -179,7 +179,7 @@ Partial Friend NotInheritable Class clsDbPRODUCT
     ''' <param name="aspParams">Any parameters needed</param>
     ''' <returns>Returns filtered PRODUCT data set.</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDsPRODUCT
+    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDsPRODUCT
         Try
             'Initialise local variables
             Dim dsPRODUCT As clsDsPRODUCT
@@ -232,7 +232,7 @@ Partial Friend NotInheritable Class clsDbPRODUCT
     ''' <param name="aspParams">Any parameters needed</param>
     ''' <returns>Returns filtered PRODUCT data set.</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDsPRODUCT
+    Friend Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDsPRODUCT
         ' The filter is built as in GetDataSetLike, and a failure is reported under the GetRecord
         ' name.
         Try
@@ -413,17 +413,7 @@ Partial Friend NotInheritable Class clsDbPRODUCT
     Partial Friend Class clsDtPRODUCT
         Inherits TypedTableBase(Of clsDrPRODUCT)
         'Private column provisions for index references
-        Private m_dcRECNUM, m_dcCOMPANY_ID, m_dcBRANCH_ID, m_dcID, m_dcPRODGRP_ID, m_dcMATRIXL_ID, m_dcITEM_CODE, _
-            m_dcBARCODE, m_dcSUPPLIER_ID, m_dcSUPERSEDING_ID, m_dcDESC, m_dcdesc2, m_dcDATE_CREATED, m_dcTYPE, _
-            m_dcALTERNATE_COUNT, m_dcUNITS, m_dcPURCH_PACK_QTY, m_dcSELL_PACK_QTY, m_dcSELL_QTY, m_dcDEPOSIT_CHARGE, _
-            m_dcTRACK_SERIAL_NO, m_dcWARRANTY_PERIOD, m_dcSHOWROOM_STOCK, m_dcCHARGE_HOURS, m_dcMECHANIC_HOURS, _
-            m_dcFIXED_PRICE, m_dcKIT, m_dcjob_type, m_dcCOMMENTS, m_dcRO_COMMENTS, m_dcBUY_IN, m_dcNO_UPDATE_QTY, _
-            m_dcFRANCHISE_ID, m_dcGST_FREE, m_dcDUTY_PERCENT, m_dcGRADE, m_dcHOLDEN_JOB_CODE, m_dcWEIGHT, _
-            m_dcPRINT_NOTE, m_dcPICTURE, m_dcDISMANTLE, m_dcSELL_CATEGORY, m_dcRECONDITIONED, m_dcNO_WEB, _
-            m_dcWORD_SEARCH, m_dcBRAND, m_dcIRN, m_dcWAREHOUSE_SUPPLIER, m_dcLOYALTY_PTS_ACC, m_dcLOYALTY_PTS_RED, _
-            m_dcSERVICE_CLAIM, m_dcDT_LASTUPDATED, m_dcFreightByTruck, m_dcReplenishCode, m_dcOnlineComments, _
-            m_dcWebBookingSeq, m_dcLength_mm, m_dcSALETYPE_ID, m_dcREPCOSKU, m_dcASHDOWNSKU, m_dcSERVER_ERROR, _
-            m_dcSYNC_TOKEN, m_dcSYNC_NEW_REC As DataColumn
+        Private m_dcRECNUM As DataColumn
         ''' <summary>
         ''' Initialise a New instance Of the <see cref="clsDtPRODUCT">clsDtPRODUCT</see> class.
         ''' </summary>

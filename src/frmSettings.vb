@@ -22,7 +22,7 @@ Public Class frmSettings
         cboBranch.SelectedValue = g_intBranchID
     End Sub
     Private Sub LoadGarneTecAcc()
-        Dim dt As DataTable = clsDbACCOUNT.GetGarneTecAccount
+        Dim dt As DataTable = clsDbACCOUNT.GetRivetMiningAccount
 
         Dim dr As DataRow
         dr = dt.NewRow

@@ -98,6 +98,29 @@ Public Class frmSyncToDevice
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Writes the list as CSV in the local MasterList folder, then copies it to the device's
+    ''' master-list folder as tableName.csv and flags that new data was sent.
+    ''' </summary>
+    Private Sub SyncDataToDevice(ByVal strCaption As String, ByVal dtData As DataTable, ByVal strTableName As String, ByVal blnSilent As Boolean)
+        If Not blnSilent Then
+            m_frmWait.lblMessage.Text = strCaption
+            Application.DoEvents()
+        End If
+
+        Dim strLocalDir As String = System.IO.Path.Combine(Application.StartupPath, "MasterList")
+        clsMethods.CheckDir(strLocalDir)
+        Dim strLocalFile As String = System.IO.Path.Combine(strLocalDir, strTableName & ".csv")
+        clsMethods.WriteToFile(clsMethods.ExportDataTableToCSV(dtData), strLocalFile, False)
+
+        If Not mdlStartUp.x_rapi.DeviceFileExists(g_strDeviceMasterListDir) Then
+            mdlStartUp.x_rapi.CreateDeviceDirectory(g_strDeviceMasterListDir)
+        End If
+        mdlStartUp.x_rapi.CopyFileToDevice(strLocalFile, g_strDeviceMasterListDir & "\" & strTableName & ".csv", True)
+
+        mdlDeclaration.g_blnHasNewSyncFile = True
+    End Sub
+
     Private Sub UltraExplorerBar1_ItemClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinExplorerBar.ItemEventArgs) Handles UltraExplorerBar1.ItemClick
         ' Must match the item Key set in the designer.
         Select Case e.Item.Key

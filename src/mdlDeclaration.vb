@@ -28,7 +28,7 @@ Module mdlDeclaration
     ''' </summary>
     Public g_intBranchID As Integer = 1
     Public g_strBranchDesc As String = ""
-    Public g_intRivetMiningID As Integer = 0
+    Public g_intGarneTecID As Integer = 0
 
     Public Const g_strAppSettingFileName As String = "AppSettings.xml"
     Public Const g_AdminPassword As String = "<ADMIN_PASSWORD>"

@@ -347,7 +347,7 @@ Module mdlStartUp
                                 , p_decProductRounding, p_strIDMark _
                                 , p_strJournalID, p_strExtraDesc _
                                 , p_strPrintCodes, p_decStockFile_RRP, p_strTaxCode _
-                                , p_intPosition)
+                                , p_intPosition, Nothing, Nothing)
                             ' Writing the new TRANSL ID back to the quote line sends the next sync
                             ' of this line down the update path instead of inserting a second
                             ' line.
@@ -391,7 +391,7 @@ Module mdlStartUp
                             , p_strCreditNoteNum, p_strReceiptNo, p_strReversal _
                             , p_strQuoteID, p_strSEQ_ID, p_strCM_ID, p_strMECHANIC_ID _
                             , p_strEnteredBy_ID, p_intDepartment, p_strPaymentType _
-                            , p_strNoLines, p_datDateCreated)
+                            , p_strNoLines, p_datDateCreated, Nothing, Nothing)
                     End If
 
                     ' Storing the header ID and Synced = True drops the quote from the @Synced =
