@@ -1,0 +1,51 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+
+''' <summary>
+''' Answers the modal windows that the program's own code opens while a test runs it on this
+''' thread: each message box is recorded and closed, and a file dialog is given FileName and
+''' accepted (Mono's dialogs are plain forms).
+''' </summary>
+Friend NotInheritable Class Dialogs
+    Implements IDisposable
+
+    Public ReadOnly Messages As New List(Of String)
+    Public FileName As String
+    Private WithEvents m_tmr As New Timer With {.Interval = 100}
+    Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+
+    Public Sub New()
+        m_tmr.Start()
+    End Sub
+
+    Private Sub m_tmr_Tick(sender As Object, e As EventArgs) Handles m_tmr.Tick
+        For Each frm As Form In New ArrayList(Application.OpenForms)
+            If frm.GetType.Name = "MessageBoxForm" Then
+                Messages.Add(CStr(frm.GetType.GetField("msgbox_text", Hidden).GetValue(frm)))
+                frm.Close()
+            ElseIf frm.GetType.Name = "DialogForm" AndAlso frm.Visible Then
+                Dim dlg As Object = frm.GetType.GetField("owner", Hidden).GetValue(frm)
+                CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dlg), ComboBox).Text = FileName
+                CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(dlg), Button).PerformClick()
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Pumps messages until the condition holds or the time runs out.
+    ''' </summary>
+    Public Shared Function WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 20) As Boolean
+        Dim dtmEnd As Date = Date.Now.AddSeconds(seconds)
+        While Not condition()
+            If Date.Now > dtmEnd Then Return False
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Return True
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_tmr.Dispose()
+    End Sub
+
+End Class

@@ -1,0 +1,57 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+
+''' <summary>
+''' J1, J10, J11: the start, the database upgrade, the tray and its Exit, the connection dialog.
+''' </summary>
+Public Class StartUpTests
+
+    Private Shared Function ModuleField(Of T)(strName As String) As T
+        Return CType(GetType(mdlStartUp).GetField(strName, BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), T)
+    End Function
+
+    <Fact>
+    Public Sub Main_UpgradesShowsTrayIconAndExitEndsIt()
+        TestDatabase.EnsureStarted()
+        Dim blnTrayShown As Boolean = False
+        Using dlg As New Dialogs, tmrExit As New Timer With {.Interval = 200}
+            AddHandler tmrExit.Tick,
+                Sub()
+                    If Not ModuleField(Of NotifyIcon)("m_NotifyIcon").Visible Then Return
+                    tmrExit.Stop()
+                    blnTrayShown = True
+                    ModuleField(Of ToolStripItem)("m_exitMenu").PerformClick()
+                End Sub
+            tmrExit.Start()
+            mdlStartUp.Main()
+            Assert.Empty(dlg.Messages)
+        End Using
+        Assert.True(blnTrayShown)
+        Assert.Equal(New String() {"&Utility", "&Exit"}, ModuleField(Of NotifyIcon)("m_NotifyIcon").ContextMenuStrip.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToArray)
+        ' The upgrade made the program's tables, and a second start applies nothing twice.
+        Assert.False(clsDbEXI_Quotes.CheckExistingByRecID(Guid.NewGuid))
+        Valtatia.VeltaRio.MySQLDatabase.DoUpgradeDatabase(g_strConnectionString, MySQLDatabase.modDbUpgrade.g_udUpgrades)
+    End Sub
+
+    <Fact>
+    Public Sub DatabaseConnection_RefusesAFailingEntryAndSavesAWorkingOne()
+        TestDatabase.EnsureStarted()
+        Using dlg As New Dialogs, frm As New frmDatabaseConnection
+            frm.Show()
+            frm.txtServer.Text = "127.0.0.1,no-port"
+            frm.txtDatabase.Text = "VeltaRio"
+            frm.txtUsername.Text = "sa"
+            frm.txtPassword.Text = "test"
+            frm.btnOK.PerformClick()
+            Assert.Equal(DialogResult.None, frm.DialogResult)
+            Assert.Contains("Unable to connect", Assert.Single(dlg.Messages))
+
+            frm.txtServer.Text = "127.0.0.1," & TestDatabase.Port
+            frm.btnOK.PerformClick()
+            Assert.Equal(DialogResult.Yes, frm.DialogResult)
+        End Using
+        Assert.Equal(TestDatabase.ConnectionString(TestDatabase.Port), g_strConnectionString)
+        Assert.Equal(g_strConnectionString, clsSettings.LoadSettings().SQLConnectionString)
+    End Sub
+
+End Class
