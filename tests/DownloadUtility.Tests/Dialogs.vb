@@ -49,3 +49,42 @@ Friend NotInheritable Class Dialogs
     End Sub
 
 End Class
+
+''' <summary>
+''' Runs the tests' window work on one thread of its own, as the program runs on its one UI
+''' thread: Mono keeps windows and timers per thread. Failures come back to the test.
+''' </summary>
+Friend Module UiThread
+
+    Private ReadOnly m_queue As New Concurrent.BlockingCollection(Of Action)
+    Private m_thread As Threading.Thread
+
+    Public Sub Run(work As Action)
+        SyncLock m_queue
+            If m_thread Is Nothing Then
+                m_thread = New Threading.Thread(Sub()
+                                                    For Each a As Action In m_queue.GetConsumingEnumerable()
+                                                        a()
+                                                    Next
+                                                End Sub) With {.IsBackground = True}
+                m_thread.SetApartmentState(Threading.ApartmentState.STA)
+                m_thread.Start()
+            End If
+        End SyncLock
+        Dim exFailure As Exception = Nothing
+        Using evtDone As New Threading.ManualResetEventSlim
+            m_queue.Add(Sub()
+                            Try
+                                work()
+                            Catch ex As Exception
+                                exFailure = ex
+                            Finally
+                                evtDone.Set()
+                            End Try
+                        End Sub)
+            evtDone.Wait()
+        End Using
+        If exFailure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(exFailure).Throw()
+    End Sub
+
+End Module

@@ -13,6 +13,13 @@ Public Class StartUpTests
     <Fact>
     Public Sub Main_UpgradesShowsTrayIconAndExitEndsIt()
         TestDatabase.EnsureStarted()
+        UiThread.Run(AddressOf RunMainUntilExit)
+        ' The upgrade made the program's tables, and a second start applies nothing twice.
+        Assert.False(clsDbEXI_Quotes.CheckExistingByRecID(Guid.NewGuid))
+        Valtatia.VeltaRio.MySQLDatabase.DoUpgradeDatabase(g_strConnectionString, MySQLDatabase.modDbUpgrade.g_udUpgrades)
+    End Sub
+
+    Private Sub RunMainUntilExit()
         Dim blnTrayShown As Boolean = False
         Using dlg As New Dialogs, tmrExit As New Timer With {.Interval = 200}
             AddHandler tmrExit.Tick,
@@ -28,14 +35,17 @@ Public Class StartUpTests
         End Using
         Assert.True(blnTrayShown)
         Assert.Equal(New String() {"&Utility", "&Exit"}, ModuleField(Of NotifyIcon)("m_NotifyIcon").ContextMenuStrip.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToArray)
-        ' The upgrade made the program's tables, and a second start applies nothing twice.
-        Assert.False(clsDbEXI_Quotes.CheckExistingByRecID(Guid.NewGuid))
-        Valtatia.VeltaRio.MySQLDatabase.DoUpgradeDatabase(g_strConnectionString, MySQLDatabase.modDbUpgrade.g_udUpgrades)
     End Sub
 
     <Fact>
     Public Sub DatabaseConnection_RefusesAFailingEntryAndSavesAWorkingOne()
         TestDatabase.EnsureStarted()
+        UiThread.Run(AddressOf AnswerConnectionDialog)
+        Assert.Equal(TestDatabase.ConnectionString(TestDatabase.Port), g_strConnectionString)
+        Assert.Equal(g_strConnectionString, clsSettings.LoadSettings().SQLConnectionString)
+    End Sub
+
+    Private Sub AnswerConnectionDialog()
         Using dlg As New Dialogs, frm As New frmDatabaseConnection
             frm.Show()
             frm.txtServer.Text = "127.0.0.1,no-port"
@@ -50,8 +60,6 @@ Public Class StartUpTests
             frm.btnOK.PerformClick()
             Assert.Equal(DialogResult.Yes, frm.DialogResult)
         End Using
-        Assert.Equal(TestDatabase.ConnectionString(TestDatabase.Port), g_strConnectionString)
-        Assert.Equal(g_strConnectionString, clsSettings.LoadSettings().SQLConnectionString)
     End Sub
 
 End Class

@@ -9,7 +9,6 @@ Imports System.Net.Sockets
 ''' </summary>
 Friend Module TestDatabase
 
-    Private m_prcServer As Process
     Public Port As Integer
     Public DeviceDir As String
 
@@ -27,28 +26,46 @@ Friend Module TestDatabase
         Return "Data Source=127.0.0.1," & intPort & ";Initial Catalog=VeltaRio;User ID=sa;Password=test"
     End Function
 
-    Public Sub EnsureStarted()
-        If m_prcServer IsNot Nothing Then Return
+    ''' <summary>
+    ''' Starts a stand-in with a new database on a free port and returns that port.
+    ''' </summary>
+    Public Function StartServer() As Integer
         Dim tlFree As New TcpListener(IPAddress.Loopback, 0)
         tlFree.Start()
-        Port = CType(tlFree.LocalEndpoint, IPEndPoint).Port
+        Dim intPort As Integer = CType(tlFree.LocalEndpoint, IPEndPoint).Port
         tlFree.Stop()
         Dim strDbFile As String = Path.Combine(Path.GetTempPath(), "du-tests-" & Guid.NewGuid.ToString("N") & ".sqlite")
         Dim strExe As String = Path.Combine(Root, "stubs", "SqlServer", "bin", "Debug", "net48", "SqlServer.exe")
-        Dim psi As New ProcessStartInfo("mono", """" & strExe & """ " & Port & " """ & strDbFile & """") With {
+        Dim psi As New ProcessStartInfo("mono", """" & strExe & """ " & intPort & " """ & strDbFile & """") With {
             .UseShellExecute = False, .RedirectStandardOutput = True}
-        m_prcServer = Process.Start(psi)
-        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() m_prcServer.Kill()
-        While Not m_prcServer.StandardOutput.ReadLine().Contains("listening")
+        Dim prcServer As Process = Process.Start(psi)
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() prcServer.Kill()
+        While Not prcServer.StandardOutput.ReadLine().Contains("listening")
         End While
+        Return intPort
+    End Function
+
+    Public Sub EnsureStarted()
+        If Port <> 0 Then Return
+        Port = StartServer()
 
         DeviceDir = Path.Combine(Path.GetTempPath(), "du-device-" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(DeviceDir)
         Environment.SetEnvironmentVariable("DEVICE_DIR", DeviceDir)
 
+        ' As Main does: the settings give the connection string and the device folders.
         g_AppSettings.SQLConnectionString = ConnectionString(Port)
-        g_strConnectionString = g_AppSettings.SQLConnectionString
+        GetType(mdlStartUp).GetMethod("ConfigurationSetttings", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing)
         Valtatia.VeltaRio.MySQLDatabase.DoUpgradeDatabase(g_strConnectionString, MySQLDatabase.modDbUpgrade.g_udUpgrades)
     End Sub
+
+    Public Function Query(strSQL As String, ParamArray aspParams() As SqlClient.SqlParameter) As DataTable
+        Dim dt As New DataTable
+        Using sda As New SqlClient.SqlDataAdapter(strSQL, g_strConnectionString)
+            sda.SelectCommand.Parameters.AddRange(aspParams)
+            sda.Fill(dt)
+        End Using
+        Return dt
+    End Function
 
 End Module
