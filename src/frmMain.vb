@@ -36,19 +36,20 @@ Public Class frmMain
         Select Case e.Item.Key
             Case "Rivet Mining's Invoices"
                 m_frm = New frmRivetInvoices
-                m_frm.MdiParent = Me
+                ' A child window, not an MDI child: Mono refuses an MDI child inside a panel.
+                m_frm.TopLevel = False
                 m_frm.Parent = SplitContainer1.Panel2
                 m_frm.Dock = DockStyle.Fill
                 m_frm.Show()
             Case "Sync Master List"
                 m_frm = New frmSyncToDevice
-                m_frm.MdiParent = Me
+                m_frm.TopLevel = False
                 m_frm.Parent = SplitContainer1.Panel2
                 m_frm.Dock = DockStyle.Fill
                 m_frm.Show()
             Case "Settings"
                 m_frm = New frmSettings
-                m_frm.MdiParent = Me
+                m_frm.TopLevel = False
                 m_frm.Parent = SplitContainer1.Panel2
                 m_frm.Dock = DockStyle.Fill
                 m_frm.Show()
@@ -67,7 +68,7 @@ Public Class frmMain
             ' Looked up by the item's Key, not its displayed Text.
             UltraExplorerBar1.Groups(0).Items("Rivet Mining's Invoices").Active = True
             m_frm = New frmRivetInvoices
-            m_frm.MdiParent = Me
+            m_frm.TopLevel = False
             m_frm.Parent = SplitContainer1.Panel2
             m_frm.Dock = DockStyle.Fill
             m_frm.Show()

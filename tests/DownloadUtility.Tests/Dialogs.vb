@@ -63,6 +63,8 @@ Friend Module UiThread
         SyncLock m_queue
             If m_thread Is Nothing Then
                 m_thread = New Threading.Thread(Sub()
+                                                    ' Mono runs a thread's timers only once a window of that thread exists.
+                                                    Dim hwnd As IntPtr = New Form().Handle
                                                     For Each a As Action In m_queue.GetConsumingEnumerable()
                                                         a()
                                                     Next

@@ -6,8 +6,11 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Class StartUpTests
 
-    Private Shared Function ModuleField(Of T)(strName As String) As T
-        Return CType(GetType(mdlStartUp).GetField(strName, BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), T)
+    ''' <summary>
+    ''' A WithEvents field of mdlStartUp, which VB compiles as a property.
+    ''' </summary>
+    Private Shared Function ModuleProperty(Of T)(strName As String) As T
+        Return CType(GetType(mdlStartUp).GetProperty(strName, BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), T)
     End Function
 
     <Fact>
@@ -24,17 +27,20 @@ Public Class StartUpTests
         Using dlg As New Dialogs, tmrExit As New Timer With {.Interval = 200}
             AddHandler tmrExit.Tick,
                 Sub()
-                    If Not ModuleField(Of NotifyIcon)("m_NotifyIcon").Visible Then Return
+                    If Not ModuleProperty(Of NotifyIcon)("m_NotifyIcon").Visible Then Return
                     tmrExit.Stop()
                     blnTrayShown = True
-                    ModuleField(Of ToolStripItem)("m_exitMenu").PerformClick()
+                    ModuleProperty(Of ToolStripItem)("m_exitMenu").PerformClick()
                 End Sub
             tmrExit.Start()
             mdlStartUp.Main()
-            Assert.Empty(dlg.Messages)
+            Assert.True(dlg.Messages.Count = 0, String.Join(vbLf, dlg.Messages))
         End Using
         Assert.True(blnTrayShown)
-        Assert.Equal(New String() {"&Utility", "&Exit"}, ModuleField(Of NotifyIcon)("m_NotifyIcon").ContextMenuStrip.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToArray)
+        Dim niTray As NotifyIcon = ModuleProperty(Of NotifyIcon)("m_NotifyIcon")
+        Assert.Equal(New String() {"&Utility", "&Exit"}, niTray.ContextMenuStrip.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToArray)
+        ' Mono's icon would otherwise leave the tray from its finalizer, after the display is gone.
+        niTray.Visible = False
     End Sub
 
     <Fact>

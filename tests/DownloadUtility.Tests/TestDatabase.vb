@@ -14,7 +14,7 @@ Friend Module TestDatabase
 
     Public ReadOnly Property Root As String
         Get
-            Dim strDir As String = AppDomain.CurrentDomain.BaseDirectory
+            Dim strDir As String = Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location)
             While Not Directory.Exists(Path.Combine(strDir, "stubs"))
                 strDir = Path.GetDirectoryName(strDir.TrimEnd("/"c))
             End While
@@ -55,7 +55,8 @@ Friend Module TestDatabase
 
         ' As Main does: the settings give the connection string and the device folders.
         g_AppSettings.SQLConnectionString = ConnectionString(Port)
-        GetType(mdlStartUp).GetMethod("ConfigurationSetttings", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing)
+        ' On the UI thread: mdlStartUp's first use makes its tray icon, which belongs to that thread.
+        UiThread.Run(Sub() GetType(mdlStartUp).GetMethod("ConfigurationSetttings", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing))
         Valtatia.VeltaRio.MySQLDatabase.DoUpgradeDatabase(g_strConnectionString, MySQLDatabase.modDbUpgrade.g_udUpgrades)
     End Sub
 
