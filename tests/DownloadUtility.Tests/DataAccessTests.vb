@@ -25,7 +25,11 @@ Public Class DataAccessTests
         TestDatabase.EnsureStarted()
         Dim intFirst As Integer = clsDbIDSYS.GetIDByFieldName("TRANSH_ID", "TRANSH")
         Assert.Equal(intFirst + 1, clsDbIDSYS.GetIDByFieldName("TRANSH_ID", "TRANSH"))
-        Dim intInvoice As Integer = clsDbGLSYS.GetIDByFieldName(1, "[SAVED_INVOICE#]", "")
+        ' -1 when the previous number is already an invoice's REF2; the sync then asks again.
+        Dim intInvoice As Integer = -1
+        While intInvoice = -1
+            intInvoice = clsDbGLSYS.GetIDByFieldName(1, "[SAVED_INVOICE#]", "")
+        End While
         Assert.Equal(intInvoice + 1, clsDbGLSYS.GetIDByFieldName(1, "[SAVED_INVOICE#]", ""))
     End Sub
 

@@ -90,3 +90,36 @@ Friend Module UiThread
     End Sub
 
 End Module
+
+''' <summary>
+''' Clicks as a user does on the stand-in controls of the forms.
+''' </summary>
+Friend Module Clicks
+
+    ''' <summary>
+    ''' Clicks the explorer bar's button of the item with that Key (the forms' bars have one group).
+    ''' </summary>
+    Public Sub ClickItem(bar As Infragistics.Win.UltraWinExplorerBar.UltraExplorerBar, strKey As String)
+        Dim btn As Button = FindButton(bar, bar.Groups(0).Items(strKey).Text)
+        Assert.NotNull(btn)
+        btn.PerformClick()
+    End Sub
+
+    Private Function FindButton(ctl As Control, strText As String) As Button
+        For Each child As Control In ctl.Controls
+            If TypeOf child Is Button AndAlso child.Text = strText Then Return CType(child, Button)
+            Dim btn As Button = FindButton(child, strText)
+            If btn IsNot Nothing Then Return btn
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Clicks the grid's visible row with that index.
+    ''' </summary>
+    Public Sub ClickRow(grid As Infragistics.Win.UltraWinGrid.UltraGrid, intRow As Integer)
+        GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(
+            grid, {New MouseEventArgs(MouseButtons.Left, 1, 30, 22 + 20 * intRow + 5, 0)})
+    End Sub
+
+End Module

@@ -40,17 +40,28 @@ Public Class DownloadTests
         If strDetailsCsv IsNot Nothing Then File.WriteAllText(Path.Combine(DetailsDir, "D" & strName), DetailsHeader & vbCrLf & strDetailsCsv)
         Dim lstMessages As List(Of String) = Nothing
         UiThread.Run(Sub()
-                         If mdlStartUp.x_Activesync Is Nothing Then mdlStartUp.x_Activesync = mdlStartUp.x_rapi.ActiveSync
                          Using dlg As New Dialogs
-                             File.WriteAllText(Path.Combine(TestDatabase.DeviceDir, "connected"), "")
-                             Assert.True(Dialogs.WaitFor(AddressOf DeviceConnected))
-                             File.Delete(Path.Combine(TestDatabase.DeviceDir, "connected"))
-                             Assert.True(Dialogs.WaitFor(Function() Not DeviceConnected()))
+                             PlugIn()
+                             Unplug()
                              lstMessages = dlg.Messages
                          End Using
                      End Sub)
         Return lstMessages
     End Function
+
+    ''' <summary>
+    ''' On the UI thread: plugs the device in and waits until the program has handled it.
+    ''' </summary>
+    Friend Shared Sub PlugIn()
+        If mdlStartUp.x_Activesync Is Nothing Then mdlStartUp.x_Activesync = mdlStartUp.x_rapi.ActiveSync
+        File.WriteAllText(Path.Combine(TestDatabase.DeviceDir, "connected"), "")
+        Assert.True(Dialogs.WaitFor(AddressOf DeviceConnected))
+    End Sub
+
+    Friend Shared Sub Unplug()
+        File.Delete(Path.Combine(TestDatabase.DeviceDir, "connected"))
+        Assert.True(Dialogs.WaitFor(Function() Not DeviceConnected()))
+    End Sub
 
     Private Shared Function Quote(uid As Guid) As DataRow
         Return TestDatabase.Query("SELECT [TransHID], [Synced] FROM [EXI_Quotes] WHERE [RecordID] = @RecordID", New SqlParameter("@RecordID", uid)).Rows(0)

@@ -9,38 +9,43 @@ Public Class StartUpTests
     ''' <summary>
     ''' A WithEvents field of mdlStartUp, which VB compiles as a property.
     ''' </summary>
-    Private Shared Function ModuleProperty(Of T)(strName As String) As T
+    ''' <summary>
+    ''' A WithEvents field of mdlStartUp, which VB compiles as a property.
+    ''' </summary>
+    Friend Shared Function ModuleProperty(Of T)(strName As String) As T
         Return CType(GetType(mdlStartUp).GetProperty(strName, BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), T)
     End Function
 
-    <Fact>
-    Public Sub Main_UpgradesShowsTrayIconAndExitEndsIt()
-        TestDatabase.EnsureStarted()
-        UiThread.Run(AddressOf RunMainUntilExit)
-        ' The upgrade made the program's tables, and a second start applies nothing twice.
-        Assert.False(clsDbEXI_Quotes.CheckExistingByRecID(Guid.NewGuid))
-        Valtatia.VeltaRio.MySQLDatabase.DoUpgradeDatabase(g_strConnectionString, MySQLDatabase.modDbUpgrade.g_udUpgrades)
-    End Sub
-
-    Private Sub RunMainUntilExit()
-        Dim blnTrayShown As Boolean = False
+    ''' <summary>
+    ''' On the UI thread: runs Main; once its tray icon shows, does the work inside the program's
+    ''' loop, then chooses Exit from the tray menu. A failure shows as Main's message.
+    ''' </summary>
+    Friend Shared Sub RunMain(whileRunning As Action)
         Using dlg As New Dialogs, tmrExit As New Timer With {.Interval = 200}
             AddHandler tmrExit.Tick,
                 Sub()
                     If Not ModuleProperty(Of NotifyIcon)("m_NotifyIcon").Visible Then Return
                     tmrExit.Stop()
-                    blnTrayShown = True
+                    whileRunning()
                     ModuleProperty(Of ToolStripItem)("m_exitMenu").PerformClick()
                 End Sub
             tmrExit.Start()
             mdlStartUp.Main()
             Assert.True(dlg.Messages.Count = 0, String.Join(vbLf, dlg.Messages))
         End Using
-        Assert.True(blnTrayShown)
-        Dim niTray As NotifyIcon = ModuleProperty(Of NotifyIcon)("m_NotifyIcon")
-        Assert.Equal(New String() {"&Utility", "&Exit"}, niTray.ContextMenuStrip.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToArray)
         ' Mono's icon would otherwise leave the tray from its finalizer, after the display is gone.
-        niTray.Visible = False
+        ModuleProperty(Of NotifyIcon)("m_NotifyIcon").Visible = False
+    End Sub
+
+    <Fact>
+    Public Sub Main_UpgradesShowsTrayIconAndExitEndsIt()
+        TestDatabase.EnsureStarted()
+        Dim astrMenu As String() = Nothing
+        UiThread.Run(Sub() RunMain(Sub() astrMenu = ModuleProperty(Of NotifyIcon)("m_NotifyIcon").ContextMenuStrip.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToArray))
+        Assert.Equal(New String() {"&Utility", "&Exit"}, astrMenu)
+        ' The upgrade made the program's tables, and a second start applies nothing twice.
+        Assert.False(clsDbEXI_Quotes.CheckExistingByRecID(Guid.NewGuid))
+        Valtatia.VeltaRio.MySQLDatabase.DoUpgradeDatabase(g_strConnectionString, MySQLDatabase.modDbUpgrade.g_udUpgrades)
     End Sub
 
     <Fact>
