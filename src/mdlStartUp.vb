@@ -702,6 +702,7 @@ Module mdlStartUp
     End Sub
 
     Private Sub exitMenu_Click(sender As Object, e As EventArgs) Handles m_exitMenu.Click
+        m_NotifyIcon.Visible = False
         Application.Exit()
     End Sub
 

@@ -9,9 +9,6 @@ Public Class StartUpTests
     ''' <summary>
     ''' A WithEvents field of mdlStartUp, which VB compiles as a property.
     ''' </summary>
-    ''' <summary>
-    ''' A WithEvents field of mdlStartUp, which VB compiles as a property.
-    ''' </summary>
     Friend Shared Function ModuleProperty(Of T)(strName As String) As T
         Return CType(GetType(mdlStartUp).GetProperty(strName, BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), T)
     End Function
@@ -33,8 +30,8 @@ Public Class StartUpTests
             mdlStartUp.Main()
             Assert.True(dlg.Messages.Count = 0, String.Join(vbLf, dlg.Messages))
         End Using
-        ' Mono's icon would otherwise leave the tray from its finalizer, after the display is gone.
-        ModuleProperty(Of NotifyIcon)("m_NotifyIcon").Visible = False
+        ' Exit took the icon out of the tray, before the display is gone.
+        Assert.False(ModuleProperty(Of NotifyIcon)("m_NotifyIcon").Visible)
     End Sub
 
     <Fact>
