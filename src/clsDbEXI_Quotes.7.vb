@@ -273,8 +273,8 @@ Partial Friend NotInheritable Class clsDbEXI_Quotes
 
 	''' <summary>
 	''' Returns the export lines for one quote. The extra inner join to EXI_QuoteDetails drops lines
-	''' without a detail row and repeats a line once for each detail row it has. The cost comes from
-	''' UNIT_COST, not the UNIT_PRICE used in GetQuotes.
+	''' without a detail row and repeats a line once for each detail row it has. The unit cost is the
+	''' line's UNIT_PRICE, as in GetQuotes.
 	''' </summary>
 	Friend Shared Function GetQuotesForTxtExport(ByVal guidQuoteRecID As Guid) As DataTable
 		Try
@@ -288,7 +288,7 @@ Partial Friend NotInheritable Class clsDbEXI_Quotes
 				"PRODDTL.[Item_Code] as [ItemCode], " & _
 				"TRANSL.[DESC] as [ItemDescription], " & _
 				"TRANSL.[QTY], " & _
-				"TRANSL.[UNIT_COST] as [UnitCost], " & _
+				"TRANSL.[UNIT_PRICE] as [UnitCost], " & _
 				"TRANSL.[AMOUNT] as [EXTENSION], " & _
 				"TRANSH.[Ref1] as [InvoiceNo] " & _
 				"FROM [EXI_Quotes] " & _

@@ -7,8 +7,8 @@ Imports System.Data.SqlClient
 Friend NotInheritable Class clsDbGLSYS
     ''' <summary>
     ''' Reads counter strFiledName for the branch, stores it plus one, and returns the new value. It
-    ''' returns -1 when the old value already appears as TRANSH.REF2, but the increment is still
-    ''' committed. Example: 41 becomes 42, and 42 is returned, or -1 if REF2 '41' exists.
+    ''' returns -1 when the new value already appears as TRANSH.REF2, but the increment is still
+    ''' committed. Example: 41 becomes 42, and 42 is returned, or -1 if REF2 '42' exists.
     ''' </summary>
     Friend Shared Function GetIDByFieldName(ByVal intBranchID As Integer, ByVal strFiledName As String, ByVal strTableName As String) As Integer
         Dim intReturn As Integer = 0
@@ -43,8 +43,8 @@ Friend NotInheritable Class clsDbGLSYS
                         strSQL = "Select Count(ID) FROM TRANSH WHERE [REF2] = @Ref2"
                         command.CommandText = strSQL
                         command.Parameters.Clear()
-                        ' REF2 is compared as text against the old value.
-                        command.Parameters.AddWithValue("@Ref2", CStr(tempReturn))
+                        ' REF2 is compared as text against the new value.
+                        command.Parameters.AddWithValue("@Ref2", CStr(intReturn))
                         Dim intCount As Integer = CInt(command.ExecuteScalar())
 
                         If (intCount > 0) Then

@@ -25,7 +25,7 @@ Public Class DataAccessTests
         TestDatabase.EnsureStarted()
         Dim intFirst As Integer = clsDbIDSYS.GetIDByFieldName("TRANSH_ID", "TRANSH")
         Assert.Equal(intFirst + 1, clsDbIDSYS.GetIDByFieldName("TRANSH_ID", "TRANSH"))
-        ' -1 when the previous number is already an invoice's REF2; the sync then asks again.
+        ' -1 when the new number is already an invoice's REF2; the sync then asks again.
         Dim intInvoice As Integer = -1
         While intInvoice = -1
             intInvoice = clsDbGLSYS.GetIDByFieldName(1, "[SAVED_INVOICE#]", "")

@@ -114,7 +114,7 @@ Public Class DownloadTests
         Dim intTransHB As Integer = Quote(uidB)("TransHID")
         Dim drInvB As DataRow = Invoice(intTransHB)
         Assert.Equal(New Decimal() {65.95D, 34D, 59.96D, 6D, -0.01D}, {drInvB("AMOUNT"), drInvB("COST"), drInvB("SUBTOTAL"), drInvB("SALES_TAX"), drInvB("ROUNDING")}.Select(Function(o) CDec(o)).ToArray)
-        Assert.NotEqual(drInvA("REF1"), drInvB("REF1"))
+        Assert.Equal(CInt(drInvA("REF1")) + 1, CInt(drInvB("REF1")))
         Assert.Equal(decReservedB + 4, Reserved(5001))
     End Sub
 

@@ -127,9 +127,9 @@ Public Class ScreenTests
         Dim astrLines As String() = File.ReadAllText(strFile).Split({vbCrLf, vbLf}, StringSplitOptions.None)
         Assert.Equal("HDR|WO-J7|ASSET-1|SHOP|05/03/2026|" & strInvoiceNo & "|PO-J7", astrLines(0))
         Assert.Equal(3, astrLines.Length)
-        ' Unit cost, then freight at 10% of it.
-        Assert.Contains("DTL|RIV-004|RIVET 4MM|3.0000|EA|7.1000|0.71||S1", astrLines)
-        Assert.Contains("DTL|DRL-010|DRILL|2.0000|EA|2.1000|0.21||S2", astrLines)
+        ' The line's unit price, then freight at 10% of it.
+        Assert.Contains("DTL|RIV-004|RIVET 4MM|3.0000|EA|12.3450|1.23||S1", astrLines)
+        Assert.Contains("DTL|DRL-010|DRILL|2.0000|EA|4.9900|0.5||S2", astrLines)
     End Sub
 
     <Fact>
