@@ -306,9 +306,9 @@ Partial Friend NotInheritable Class clsDbSALESMAN
     Friend Shared Function GetRecord() As clsDsSALESMAN
         Dim dsData As clsDsSALESMAN
         Try
-            ' This query has no filter and no TOP clause, so Fill loads every row of the table
+            ' This query has no filter, so TOP 1 limits Fill to the first row the server returns
             ' into the returned dataset.
-            Dim strSQL As String = "SELECT [RECNUM], [COMPANY_ID], [BRANCH_ID], [ID], [CODE], [NAME], [TYPE], [COMM_PERCENT], [COMM_TYPE], [LOW1], [HIGH1], [PERCENT1], [LOW2], [HIGH2], [PERCENT2], [LOW3], [HIGH3], [PERCENT3], [LOW4], [HIGH4], [PERCENT4], [LOW5], [HIGH5], [PERCENT5], [COMM_PER_SALE], [inactive] FROM [SALESMAN]"
+            Dim strSQL As String = "SELECT TOP 1 [RECNUM], [COMPANY_ID], [BRANCH_ID], [ID], [CODE], [NAME], [TYPE], [COMM_PERCENT], [COMM_TYPE], [LOW1], [HIGH1], [PERCENT1], [LOW2], [HIGH2], [PERCENT2], [LOW3], [HIGH3], [PERCENT3], [LOW4], [HIGH4], [PERCENT4], [LOW5], [HIGH5], [PERCENT5], [COMM_PER_SALE], [inactive] FROM [SALESMAN]"
             Using scConnection As New SqlConnection(g_strConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
