@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports System.Text.RegularExpressions
 
 Partial Friend NotInheritable Class clsDbACCOUNT
 
@@ -174,7 +175,7 @@ Partial Friend NotInheritable Class clsDbACCOUNT
         Try
             Dim strSql As String
 
-            If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") OrElse Not IsPlainOrderBy(strOrderBy)) Then Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
 
             ' The sort text is joined directly after "ORDER BY ".
             strSql = "SELECT [RECNUM], [COMPANY_ID], [BRANCH_ID], [ID], [ACAREA_ID], [ACGROUP_ID], [CODE], [DESC], [DATE_CREATED], [OPENING_BALANCE], [CURRENT_BALANCE], [CREDIT_RETURN], [TYPE], [GLCHART_ID], [INTERNAL], [BILLING_ACCOUNT], [STREET_ADDRESS], [STREET_SUBURB], [STREET_STATE], [STREET_POSTCODE], [POSTAL_ADDRESS], [POSTAL_SUBURB], [POSTAL_STATE], [POSTAL_POSTCODE], [DEL_ADDRESS], [DEL_SUBURB], [DEL_STATE], [DEL_POSTCODE], [REFERENCE], [CREDLIMIT_TYPE], [CREDLIMIT_AMT], [CREDLIMIT_DAYS], [CREDLIMIT_STOP], [TAX_EXEMPT_NUM], [RETAIL_WSALE], [SALES_AREA], [DELIVERY_AMT], [PRICE_CODE], [ORDERNUM_REQ], [BF_OR_OI], [CASH_OR_ACCOUNT], [RRP_DISPLAY], [ACCOUNT_FEE], [LAST_STATEMENT], [MATRIX_COUNT], [LEAD_TIME], [CHEQUE_NAME], [BANK_NAME], [BANK_BRANCH], [BANK_ACCOUNT], [ACCOUNT_NUMBER], [NUMBER_VEHICLES], [COMMENTS], [EFT], [PRINTER_NUMBER], [DRIVERS_LICENCE], [LICENCE_EXPIRY], [DATE_OF_BIRTH], [FLOORPLAN_AMT], [ABN], [NOT_GST_REG], [DEALER_LICENCE], [INACTIVE], [DISPLAY_NAME], [PRICE_INC_GST], [ORDER_NUM_QTY], [GENDER], [PRIVACY], [USE_BACKORDER], [CASH_PRINT_OPT], [CODE2], [ZERO_DATE], [SALETYPE_ID], [SOURCE], [CUSTOMERSTATUS], [AMOUNT1], [AMOUNT2], [AMOUNT3], [PRINT_BPAY], [BPAY_REFERENCE], [BPAY_TYPE], [LOYALCAM_ID], [LOYALTY_MEMNUM], [LOY_POINTS_ACCUM], [LOY_QUAL_TO_REDEEM], [DT_LASTUPDATED], [LABOUR_PRICE_CODE], [IS_COMPANY], [PERMS_ALLOWED], [STREET_COUNTRY], [POSTAL_COUNTRY], [DEL_COUNTRY], [OSO_UID], [OSO_PWD], [OSO_WAU_Rec], [OSO_Active], [CO_EXT_ID], [SERVER_ERROR], [SYNC_TOKEN], [SYNC_NEW_REC] FROM [ACCOUNT] ORDER BY " & strOrderBy
@@ -267,7 +268,7 @@ Partial Friend NotInheritable Class clsDbACCOUNT
             ' This check runs after the WHERE clause is built and before ORDER BY is appended,
             ' because SQL requires ORDER BY to come after WHERE. The same character rules apply as
             ' in the unfiltered GetDataTableSort.
-            If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") OrElse Not IsPlainOrderBy(strOrderBy)) Then Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
 
             ' For example, the parameters @COMPANY_ID and @INACTIVE with sort text "[CODE]"
             ' produce "... WHERE [COMPANY_ID] = @COMPANY_ID AND [INACTIVE] = @INACTIVE ORDER BY
@@ -289,6 +290,16 @@ Partial Friend NotInheritable Class clsDbACCOUNT
         End Try
 
         Return dtACCOUNT
+    End Function
+
+    ''' <summary>
+    '''     True when the sort text is only a comma-separated list of column names, each
+    '''     optionally followed by ASC or DESC.
+    ''' </summary>
+    Private Shared Function IsPlainOrderBy(ByVal strOrderBy As String) As Boolean
+        Const strName As String = "(?:\[[^\]]+\]|\w+)"
+        Const strItem As String = "\s*" & strName & "(?:\." & strName & ")*(?:\s+(?:ASC|DESC))?\s*"
+        Return Regex.IsMatch(strOrderBy, "^" & strItem & "(?:," & strItem & ")*\z", RegexOptions.IgnoreCase)
     End Function
 
 #End Region
