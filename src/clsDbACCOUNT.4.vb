@@ -2,10 +2,11 @@ Imports System.Data.SqlClient
 Partial Friend NotInheritable Class clsDbACCOUNT
 
     ''' <summary>
-    ''' Sets every column of ACCOUNT from the arguments, in the order the SET list names them. Each
+    ''' Sets every column of ACCOUNT except RECNUM, which selects the row, from the arguments, in the
+    ''' order the SET list names them. Each
     ''' argument is bound to the placeholder of the same name, so adding, removing or renaming a
-    ''' column means changing the SQL text and the matching Parameters.Add line together. Only CODE,
-    ''' DESC, DISPLAY_NAME, CODE2, SYNC_TOKEN and SYNC_NEW_REC turn a missing value into NULL here.
+    ''' column means changing the SQL text and the matching Parameters.Add line together. Any
+    ''' argument left as Nothing is sent as NULL here.
     ''' </summary>
     Friend Shared Sub Update(ByVal intRECNUM As Integer, ByVal intCOMPANY_ID As Integer, ByVal intBRANCH_ID As Integer, ByVal intID As Integer, ByVal intACAREA_ID As Integer, ByVal intACGROUP_ID As Integer, ByVal strCODE As String, ByVal strDESC As String, ByVal dtDATE_CREATED As Date, ByVal decOPENING_BALANCE As Decimal, ByVal decCURRENT_BALANCE As Decimal, ByVal decCREDIT_RETURN As Decimal, ByVal strTYPE As String, ByVal intGLCHART_ID As Integer, ByVal strINTERNAL As String, ByVal intBILLING_ACCOUNT As Integer, ByVal strSTREET_ADDRESS As String, ByVal strSTREET_SUBURB As String, ByVal strSTREET_STATE As String, ByVal strSTREET_POSTCODE As String, ByVal strPOSTAL_ADDRESS As String, ByVal strPOSTAL_SUBURB As String, ByVal strPOSTAL_STATE As String, ByVal strPOSTAL_POSTCODE As String, ByVal strDEL_ADDRESS As String, ByVal strDEL_SUBURB As String, ByVal strDEL_STATE As String, ByVal strDEL_POSTCODE As String, ByVal strREFERENCE As String, ByVal strCREDLIMIT_TYPE As String, ByVal decCREDLIMIT_AMT As Decimal, ByVal shtCREDLIMIT_DAYS As Short, ByVal strCREDLIMIT_STOP As String, ByVal strTAX_EXEMPT_NUM As String, ByVal strRETAIL_WSALE As String, ByVal strSALES_AREA As String, ByVal decDELIVERY_AMT As Decimal, ByVal intPRICE_CODE As Integer, ByVal strORDERNUM_REQ As String, ByVal strBF_OR_OI As String, ByVal strCASH_OR_ACCOUNT As String, ByVal strRRP_DISPLAY As String, ByVal decACCOUNT_FEE As Decimal, ByVal dtLAST_STATEMENT As Date, ByVal intMATRIX_COUNT As Integer, ByVal shtLEAD_TIME As Short, ByVal strCHEQUE_NAME As String, ByVal strBANK_NAME As String, ByVal strBANK_BRANCH As String, ByVal strBANK_ACCOUNT As String, ByVal strACCOUNT_NUMBER As String, ByVal intNUMBER_VEHICLES As Integer, ByVal strCOMMENTS As String, ByVal strEFT As String, ByVal shtPRINTER_NUMBER As Short, ByVal strDRIVERS_LICENCE As String, ByVal strLICENCE_EXPIRY As String, ByVal dtDATE_OF_BIRTH As Date, ByVal decFLOORPLAN_AMT As Decimal, ByVal strABN As String, ByVal strNOT_GST_REG As String, ByVal strDEALER_LICENCE As String, ByVal strINACTIVE As String, ByVal strDISPLAY_NAME As String, ByVal strPRICE_INC_GST As String, ByVal shtORDER_NUM_QTY As Short, ByVal strGENDER As String, ByVal strPRIVACY As String, ByVal strUSE_BACKORDER As String, ByVal strCASH_PRINT_OPT As String, ByVal strCODE2 As String, ByVal dtZERO_DATE As Date, ByVal intSALETYPE_ID As Integer, ByVal strSOURCE As String, ByVal strCUSTOMERSTATUS As String, ByVal decAMOUNT1 As Decimal, ByVal decAMOUNT2 As Decimal, ByVal decAMOUNT3 As Decimal, ByVal strPRINT_BPAY As String, ByVal strBPAY_REFERENCE As String, ByVal strBPAY_TYPE As String, ByVal intLOYALCAM_ID As Integer, ByVal strLOYALTY_MEMNUM As String, ByVal decLOY_POINTS_ACCUM As Decimal, ByVal strLOY_QUAL_TO_REDEEM As String, ByVal dtDT_LASTUPDATED As Date, ByVal strLABOUR_PRICE_CODE As String, ByVal strIS_COMPANY As String, ByVal strPERMS_ALLOWED As String, ByVal strSTREET_COUNTRY As String, ByVal strPOSTAL_COUNTRY As String, ByVal strDEL_COUNTRY As String, ByVal strOSO_UID As String, ByVal strOSO_PWD As String, ByVal intOSO_WAU_Rec As Integer, ByVal strOSO_Active As String, ByVal intCO_EXT_ID As Integer, ByVal strSERVER_ERROR As String, ByVal intSYNC_TOKEN As System.Nullable(Of Integer), ByVal intSYNC_NEW_REC As System.Nullable(Of Integer))
 
@@ -113,7 +114,7 @@ Partial Friend NotInheritable Class clsDbACCOUNT
 
         Dim strSql As String = _
             "UPDATE [ACCOUNT] SET " & _
-            "[RECNUM] = @RECNUM, [COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, " & _
+            "[COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, " & _
             "[ID] = @ID, [ACAREA_ID] = @ACAREA_ID, [ACGROUP_ID] = @ACGROUP_ID, " & _
             "[CODE] = @CODE, [DESC] = @DESC, [DATE_CREATED] = @DATE_CREATED, " & _
             "[OPENING_BALANCE] = @OPENING_BALANCE, [CURRENT_BALANCE] = @CURRENT_BALANCE, [CREDIT_RETURN] = @CREDIT_RETURN, " & _
@@ -147,7 +148,8 @@ Partial Friend NotInheritable Class clsDbACCOUNT
             "[STREET_COUNTRY] = @STREET_COUNTRY, [POSTAL_COUNTRY] = @POSTAL_COUNTRY, [DEL_COUNTRY] = @DEL_COUNTRY, " & _
             "[OSO_UID] = @OSO_UID, [OSO_PWD] = @OSO_PWD, [OSO_WAU_Rec] = @OSO_WAU_Rec, [OSO_Active] = @OSO_Active, " & _
             "[CO_EXT_ID] = @CO_EXT_ID, " & _
-            "[SERVER_ERROR] = @SERVER_ERROR, [SYNC_TOKEN] = @SYNC_TOKEN, [SYNC_NEW_REC] = @SYNC_NEW_REC"
+            "[SERVER_ERROR] = @SERVER_ERROR, [SYNC_TOKEN] = @SYNC_TOKEN, [SYNC_NEW_REC] = @SYNC_NEW_REC " & _
+            "WHERE [RECNUM] = @RECNUM"
         ' All failures below, from opening the connection to running the statement, come out as
         ' one ApplicationException that keeps the original as its InnerException.
         Try
@@ -296,6 +298,10 @@ Partial Friend NotInheritable Class clsDbACCOUNT
                     Else
                         SQLCmd.Parameters.Add("@SYNC_NEW_REC", SqlDbType.Int).Value = intSYNC_NEW_REC
                     End If
+
+                    For Each p As SqlParameter In SQLCmd.Parameters
+                        If p.Value Is Nothing Then p.Value = DBNull.Value
+                    Next
 
                     ' The row count from ExecuteNonQuery is discarded, so an update that touches
                     ' zero rows returns normally with no error.
