@@ -230,7 +230,8 @@ Partial Friend NotInheritable Class clsDbACCOUNT
                       " [CO_EXT_ID] = @CO_EXT_ID," & _
                       " [SERVER_ERROR] = @SERVER_ERROR," & _
                       " [SYNC_TOKEN] = @SYNC_TOKEN," & _
-                      " [SYNC_NEW_REC] = @SYNC_NEW_REC")
+                      " [SYNC_NEW_REC] = @SYNC_NEW_REC" & _
+                      " WHERE [RECNUM] = @RECNUM")
 
             Using cmdUpdate As New SqlCommand(strSQL, scConnection)
 
