@@ -642,7 +642,7 @@ Partial Friend NotInheritable Class clsDbACCOUNT
                         "[SERVER_ERROR], " & _
                         "[SYNC_TOKEN], " & _
                         "[SYNC_NEW_REC] " & _
-                    "FROM [ACCOUNT] ORDER BY " & strOrderBy
+                    "FROM [ACCOUNT]" & If(String.IsNullOrWhiteSpace(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             Using cn As New SqlClient.SqlConnection(g_strConnectionString)
                 cn.Open()
@@ -964,7 +964,7 @@ Partial Friend NotInheritable Class clsDbACCOUNT
 
             ' For example, strOrderBy "[CODE]" with "@BRANCH_ID" gives "... FROM [ACCOUNT] WHERE
             ' [BRANCH_ID] = @BRANCH_ID ORDER BY [CODE]".
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
 
             Using cn As New SqlClient.SqlConnection(g_strConnectionString)
                 cn.Open()
