@@ -235,10 +235,11 @@ Partial Friend NotInheritable Class clsDbEXI_Quotes
 				"WHERE EXI_Quotes.[IsRivetQuote]=1"
 
 
-			' The range is applied only when dtFromDate has a value. BETWEEN includes both ends,
-			' so a dtToDate with no time part leaves out rows entered later on that day.
+			' The range is applied only when dtFromDate has a value, and has no upper end when
+			' dtToDate has none. Both ends are inclusive, so a dtToDate with no time part leaves
+			' out rows entered later on that day.
 			If dtFromDate IsNot Nothing Then
-				strSQLStatement = strSQLStatement & " AND (EXI_Quotes.[DateEntered] BETWEEN @FromDate AND @ToDate)"
+				strSQLStatement = strSQLStatement & " AND (EXI_Quotes.[DateEntered] >= @FromDate AND (@ToDate IS NULL OR EXI_Quotes.[DateEntered] <= @ToDate))"
 			End If
 			If strPONo.Length > 0 Then
 				strSQLStatement = strSQLStatement & " AND TRANSH.[ORDER_NUMBER]=@PONumber"
@@ -255,7 +256,7 @@ Partial Friend NotInheritable Class clsDbEXI_Quotes
 					End If
 					If dtFromDate IsNot Nothing Then
 						SCmd.Parameters.Add(New SqlParameter("@FromDate", dtFromDate))
-						SCmd.Parameters.Add(New SqlParameter("@ToDate", dtToDate))
+						SCmd.Parameters.Add(New SqlParameter("@ToDate", SqlDbType.DateTime)).Value = If(dtToDate.HasValue, CObj(dtToDate.Value), DBNull.Value)
 					End If
 					Using sdaAdapter As SqlDataAdapter = New SqlDataAdapter(SCmd)
 
