@@ -186,7 +186,7 @@ Friend NotInheritable Class clsDbGLCALNDR
 
 		Try
 			Dim strSql As String
-			strSql = "UPDATE [GLCALNDR] SET [RECNUM] = @RECNUM, [COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, [YEAR] = @YEAR, [PERIOD] = @PERIOD, [START_DATE] = @START_DATE, [END_DATE] = @END_DATE, [CLOSED] = @CLOSED, [U_CLOSED] = @U_CLOSED, [DAYS_FOR_PERIOD] = @DAYS_FOR_PERIOD"
+			strSql = "UPDATE [GLCALNDR] SET [RECNUM] = @RECNUM, [COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, [YEAR] = @YEAR, [PERIOD] = @PERIOD, [START_DATE] = @START_DATE, [END_DATE] = @END_DATE, [CLOSED] = @CLOSED, [U_CLOSED] = @U_CLOSED, [DAYS_FOR_PERIOD] = @DAYS_FOR_PERIOD WHERE [RECNUM] = @RECNUM"
 
 			Using scConnection As New System.Data.SqlClient.SqlConnection(g_strConnectionString)
 				scConnection.Open()
@@ -285,7 +285,7 @@ Friend NotInheritable Class clsDbGLCALNDR
 
 		Try
 			Dim strSql As String
-			strSql = "UPDATE [GLCALNDR] SET [RECNUM] = @RECNUM, [COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, [YEAR] = @YEAR, [PERIOD] = @PERIOD, [START_DATE] = @START_DATE, [END_DATE] = @END_DATE, [CLOSED] = @CLOSED, [U_CLOSED] = @U_CLOSED, [DAYS_FOR_PERIOD] = @DAYS_FOR_PERIOD"
+			strSql = "UPDATE [GLCALNDR] SET [RECNUM] = @RECNUM, [COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, [YEAR] = @YEAR, [PERIOD] = @PERIOD, [START_DATE] = @START_DATE, [END_DATE] = @END_DATE, [CLOSED] = @CLOSED, [U_CLOSED] = @U_CLOSED, [DAYS_FOR_PERIOD] = @DAYS_FOR_PERIOD WHERE [RECNUM] = @RECNUM"
 
 			Using scCommand As New System.Data.SqlClient.SqlCommand(strSql, scConnection)
 				scCommand.Parameters.Add("@RECNUM", SqlDbType.Int).Value = intRECNUM
@@ -366,7 +366,7 @@ Friend NotInheritable Class clsDbGLCALNDR
 
 		Try
 			Dim strSql As String
-			strSql = "UPDATE [GLCALNDR] SET [RECNUM] = @RECNUM, [COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, [YEAR] = @YEAR, [PERIOD] = @PERIOD, [START_DATE] = @START_DATE, [END_DATE] = @END_DATE, [CLOSED] = @CLOSED, [U_CLOSED] = @U_CLOSED, [DAYS_FOR_PERIOD] = @DAYS_FOR_PERIOD"
+			strSql = "UPDATE [GLCALNDR] SET [RECNUM] = @RECNUM, [COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, [YEAR] = @YEAR, [PERIOD] = @PERIOD, [START_DATE] = @START_DATE, [END_DATE] = @END_DATE, [CLOSED] = @CLOSED, [U_CLOSED] = @U_CLOSED, [DAYS_FOR_PERIOD] = @DAYS_FOR_PERIOD WHERE [RECNUM] = @RECNUM"
 
 			Using scCommand As New System.Data.SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 				scCommand.Parameters.Add("@RECNUM", SqlDbType.Int).Value = intRECNUM
@@ -3336,8 +3336,10 @@ Friend NotInheritable Class clsDbGLCALNDR
 				End Using
 				scConnection.Close()
 			End Using
+		Catch ex As System.Threading.ThreadAbortException
+			Throw
 		Catch ex As Exception
-			' Any failure here, including a connection that cannot be opened, reaches the caller
+			' Any other failure, including a connection that cannot be opened, reaches the caller
 			' wrapped with the GetGLPeriod prefix.
 			Throw New ApplicationException("clsDbGLCALNDR.GetGLPeriod: Error retrieving data from table ""GLCALNDR"": " + ex.Message, ex)
 		End Try
