@@ -55,6 +55,7 @@ Friend NotInheritable Class clsDbGLSYS
                             transaction.Commit()
                         Catch exp As System.Exception
                             transaction.Rollback()
+                            Throw
                         End Try
                     End Using
                 End Using
