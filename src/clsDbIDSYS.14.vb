@@ -450,7 +450,7 @@ Partial Friend NotInheritable Class clsDbIDSYS
 						scmdCommand.Connection = scNewConnect
 						scmdCommand.Transaction = stTranIDSYS
 						'this code increment current ID in IDSYS and get the Next ID for Current Record
-						strSQL = "Select " & strFiledName & " FROM IDSYS WHERE [RECNUM] =(Select MIN(RECNUM) from IDSYS)"
+						strSQL = "Select " & strFiledName & " FROM IDSYS WITH (UPDLOCK, HOLDLOCK) WHERE [RECNUM] =(Select MIN(RECNUM) from IDSYS)"
 						' The read and the UPDATE both pick the row with the lowest RECNUM, so
 						' when IDSYS holds several rows they still read and write the same
 						' counter. strFiledName is placed into the SQL text as is, so it must be a
@@ -484,6 +484,7 @@ Partial Friend NotInheritable Class clsDbIDSYS
 							stTranIDSYS.Commit()
 						Catch exc As Exception
 							stTranIDSYS.Rollback()
+							Throw
 						End Try
 					End Using
 				End Using

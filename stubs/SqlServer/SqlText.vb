@@ -1,6 +1,7 @@
 ' Stand-in for SQL Server for this project: the T-SQL text handling of the stand-in. It splits a
 ' batch into statements and changes only what SQLite would read differently from SQL Server:
-' - "dbo." prefixes are dropped, N'..' strings lose the N;
+' - "dbo." prefixes are dropped, N'..' strings lose the N, table hints such as WITH (UPDLOCK) are
+'   dropped (the stand-in runs one request at a time);
 ' - CREATE TABLE / ALTER TABLE ... ADD: each SQL Server column type T is declared to SQLite as
 '   "SS_T(args)" (decimal and money as "SS_DECIMAL_TEXT(p,s)", so SQLite stores them as exact text;
 '   "max" as -1), string and uniqueidentifier columns get the collation SSCI (case-insensitive,
@@ -143,6 +144,16 @@ Friend Module SqlText
         Return names
     End Function
 
+    Private ReadOnly TableHints As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {"UPDLOCK", "HOLDLOCK"}
+
+    ' The index of the first significant token after index i (t.Count when there is none).
+    Private Function NextSig(t As List(Of String), i As Integer) As Integer
+        Do
+            i += 1
+        Loop While i < t.Count AndAlso IsSpace(t(i))
+        Return i
+    End Function
+
     ' The SQLite text of one statement.
     Friend Function Translate(tokens As List(Of String)) As String
         Dim t As New List(Of String)(tokens)
@@ -153,6 +164,14 @@ Friend Module SqlText
                 t.RemoveRange(i, 2)
             ElseIf (t(i) = "N" OrElse t(i) = "n") AndAlso i + 1 < t.Count AndAlso t(i + 1).StartsWith("'") Then
                 t.RemoveAt(i)
+            End If
+        Next
+        ' table hints
+        For i = t.Count - 1 To 0 Step -1
+            If Not t(i).Equals("WITH", StringComparison.OrdinalIgnoreCase) Then Continue For
+            Dim open = NextSig(t, i)
+            If open < t.Count AndAlso t(open) = "(" AndAlso NextSig(t, open) < t.Count AndAlso TableHints.Contains(t(NextSig(t, open))) Then
+                t.RemoveRange(i, t.IndexOf(")", open) - i + 1)
             End If
         Next
         ' catalog views
