@@ -94,7 +94,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
                     "[PRICE6] = @PRICE6, " & _
                     "[PRICE7] = @PRICE7, " & _
                     "[SYNC_TOKEN] = @SYNC_TOKEN, " & _
-                    "[SYNC_NEW_REC] = @SYNC_NEW_REC" & _
+                    "[SYNC_NEW_REC] = @SYNC_NEW_REC WHERE [RECNUM] = @RECNUM" & _
                     ""
 
             ' The command runs on the caller's open connection and inside stTransaction. This
@@ -434,7 +434,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
                 "ORDER BY " & strOrderBy & ""
 
             ' Only column names, brackets, commas, periods and spaces may form the sort clause
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\., ]*$") Then Throw New ApplicationException("Invalid sort clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid sort clause: " & strOrderBy)
 
             ' The sort check above runs before the connection opens, so a rejected clause never
             ' reaches the server. "[ITEM_CODE] DESC, [BRANCH_ID]" passes, but parentheses, quotes,
