@@ -39,7 +39,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
             ' parameter.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
-            lstrSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then lstrSQL &= " ORDER BY " & strOrderBy
 
             ' A connection is opened per call; Using closes it when Fill throws and when the
             ' method returns from inside the block.
@@ -173,7 +173,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
 
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
-            lstrSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then lstrSQL &= " ORDER BY " & strOrderBy
 
             Using lcnMain As New SqlConnection(g_strConnectionString)
 
@@ -264,7 +264,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
             ' statement.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
-            Dim lstrSQL As String = "SELECT [RECNUM], [COMPANY_ID], [BRANCH_ID], [ID], [PRODUCT_ID], [ITEM_CODE], [LOCATION1], [LOCATION2], [RETAIL_PRICE], [AVERAGE_COST], [LAST_COST], [CURRENT_COST], [DONT_REORDER], [WEEKS_COVER], [MAXIMUM], [MINIMUM], [LAST_PRICE_UPD], [QTY_ON_HAND], [QTY_IN_KITS], [QTY_ON_ORDER], [QTY_RESERVED], [QTY_PRE_SOLD], [QTY_ON_LAYBY], [QTY_DEL_DOCKET], [QTY_STOCKTAKE], [STAKE_COUNTED], [PRICE2], [PRICE3], [PRICE4], [COST2], [COST3], [STOCKORDERCOST], [QTY_RETURNED], [QTY_BACKORDER], [QTY_BO_PEND], [INACTIVE], [DT_LASTUPDATED], [LAST_COST_UPD], [PRICE5], [PRICE6], [PRICE7], [SYNC_TOKEN], [SYNC_NEW_REC] FROM [PRODDTL] ORDER BY " & strOrderBy
+            Dim lstrSQL As String = "SELECT [RECNUM], [COMPANY_ID], [BRANCH_ID], [ID], [PRODUCT_ID], [ITEM_CODE], [LOCATION1], [LOCATION2], [RETAIL_PRICE], [AVERAGE_COST], [LAST_COST], [CURRENT_COST], [DONT_REORDER], [WEEKS_COVER], [MAXIMUM], [MINIMUM], [LAST_PRICE_UPD], [QTY_ON_HAND], [QTY_IN_KITS], [QTY_ON_ORDER], [QTY_RESERVED], [QTY_PRE_SOLD], [QTY_ON_LAYBY], [QTY_DEL_DOCKET], [QTY_STOCKTAKE], [STAKE_COUNTED], [PRICE2], [PRICE3], [PRICE4], [COST2], [COST3], [STOCKORDERCOST], [QTY_RETURNED], [QTY_BACKORDER], [QTY_BO_PEND], [INACTIVE], [DT_LASTUPDATED], [LAST_COST_UPD], [PRICE5], [PRICE6], [PRICE7], [SYNC_TOKEN], [SYNC_NEW_REC] FROM [PRODDTL]" & If(String.IsNullOrWhiteSpace(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             Using lcnMain As New SqlConnection(g_strConnectionString)
 
@@ -373,7 +373,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
 
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
-            lstrSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then lstrSQL &= " ORDER BY " & strOrderBy
 
             Using lcnMain As New SqlConnection(g_strConnectionString)
 
@@ -492,7 +492,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
 
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
-            lstrSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then lstrSQL &= " ORDER BY " & strOrderBy
 
             Using lcnMain As New SqlConnection(g_strConnectionString)
 
