@@ -147,7 +147,8 @@ Partial Friend NotInheritable Class clsDbPRODUCT
 			  "[ASHDOWNSKU] = @ASHDOWNSKU, " & _
 			  "[SERVER_ERROR] = @SERVER_ERROR, " & _
 			  "[SYNC_TOKEN] = @SYNC_TOKEN, " & _
-			  "[SYNC_NEW_REC] = @SYNC_NEW_REC"
+			  "[SYNC_NEW_REC] = @SYNC_NEW_REC " & _
+			 "WHERE [RECNUM] = @RECNUM"
 
 			' The command runs on the caller's connection and transaction; the connection must
 			' already be open. If a local transaction is pending on that connection, stTransaction
