@@ -101,7 +101,7 @@ Partial Friend NotInheritable Class clsDbPRODUCT
       If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
       ' For example, "[DESC] DESC, ITEM_CODE" passes the check above. Any sort text containing a
       ' semicolon, quote, parenthesis or hyphen is rejected before reaching this line.
-      strSQL &= " ORDER BY " & strOrderBy
+      If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
 
       Using scConnection As New SqlConnection(g_strConnectionString)
         scConnection.Open()
