@@ -176,7 +176,7 @@ Partial Friend NotInheritable Class clsDbSALESMAN
         ' Every column, including RECNUM and ID, is written from the arguments, so each one must
         ' be supplied.
         Try
-            Const strSQL As String = "UPDATE [SALESMAN] SET [RECNUM] = @RECNUM, [COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, [ID] = @ID, [CODE] = @CODE, [NAME] = @NAME, [TYPE] = @TYPE, [COMM_PERCENT] = @COMM_PERCENT, [COMM_TYPE] = @COMM_TYPE, [LOW1] = @LOW1, [HIGH1] = @HIGH1, [PERCENT1] = @PERCENT1, [LOW2] = @LOW2, [HIGH2] = @HIGH2, [PERCENT2] = @PERCENT2, [LOW3] = @LOW3, [HIGH3] = @HIGH3, [PERCENT3] = @PERCENT3, [LOW4] = @LOW4, [HIGH4] = @HIGH4, [PERCENT4] = @PERCENT4, [LOW5] = @LOW5, [HIGH5] = @HIGH5, [PERCENT5] = @PERCENT5, [COMM_PER_SALE] = @COMM_PER_SALE, [inactive] = @inactive"
+            Const strSQL As String = "UPDATE [SALESMAN] SET [RECNUM] = @RECNUM, [COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, [ID] = @ID, [CODE] = @CODE, [NAME] = @NAME, [TYPE] = @TYPE, [COMM_PERCENT] = @COMM_PERCENT, [COMM_TYPE] = @COMM_TYPE, [LOW1] = @LOW1, [HIGH1] = @HIGH1, [PERCENT1] = @PERCENT1, [LOW2] = @LOW2, [HIGH2] = @HIGH2, [PERCENT2] = @PERCENT2, [LOW3] = @LOW3, [HIGH3] = @HIGH3, [PERCENT3] = @PERCENT3, [LOW4] = @LOW4, [HIGH4] = @HIGH4, [PERCENT4] = @PERCENT4, [LOW5] = @LOW5, [HIGH5] = @HIGH5, [PERCENT5] = @PERCENT5, [COMM_PER_SALE] = @COMM_PER_SALE, [inactive] = @inactive WHERE [RECNUM] = @RECNUM"
             ' Opens a fresh connection for this call and releases it at End Using, outside any
             ' transaction the caller may hold.
             Using scConnection As New SqlConnection(g_strConnectionString)
@@ -270,7 +270,7 @@ Partial Friend NotInheritable Class clsDbSALESMAN
         ' Runs on the caller's open connection, which is never closed or disposed here. It has no
         ' transaction argument, so it cannot run on a connection with a pending local transaction.
         Try
-            Const strSQL As String = "UPDATE [SALESMAN] SET [RECNUM] = @RECNUM, [COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, [ID] = @ID, [CODE] = @CODE, [NAME] = @NAME, [TYPE] = @TYPE, [COMM_PERCENT] = @COMM_PERCENT, [COMM_TYPE] = @COMM_TYPE, [LOW1] = @LOW1, [HIGH1] = @HIGH1, [PERCENT1] = @PERCENT1, [LOW2] = @LOW2, [HIGH2] = @HIGH2, [PERCENT2] = @PERCENT2, [LOW3] = @LOW3, [HIGH3] = @HIGH3, [PERCENT3] = @PERCENT3, [LOW4] = @LOW4, [HIGH4] = @HIGH4, [PERCENT4] = @PERCENT4, [LOW5] = @LOW5, [HIGH5] = @HIGH5, [PERCENT5] = @PERCENT5, [COMM_PER_SALE] = @COMM_PER_SALE, [inactive] = @inactive"
+            Const strSQL As String = "UPDATE [SALESMAN] SET [RECNUM] = @RECNUM, [COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, [ID] = @ID, [CODE] = @CODE, [NAME] = @NAME, [TYPE] = @TYPE, [COMM_PERCENT] = @COMM_PERCENT, [COMM_TYPE] = @COMM_TYPE, [LOW1] = @LOW1, [HIGH1] = @HIGH1, [PERCENT1] = @PERCENT1, [LOW2] = @LOW2, [HIGH2] = @HIGH2, [PERCENT2] = @PERCENT2, [LOW3] = @LOW3, [HIGH3] = @HIGH3, [PERCENT3] = @PERCENT3, [LOW4] = @LOW4, [HIGH4] = @HIGH4, [PERCENT4] = @PERCENT4, [LOW5] = @LOW5, [HIGH5] = @HIGH5, [PERCENT5] = @PERCENT5, [COMM_PER_SALE] = @COMM_PER_SALE, [inactive] = @inactive WHERE [RECNUM] = @RECNUM"
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.Parameters.Add("@RECNUM", System.Data.SqlDbType.Int).Value = intRECNUM
                 scCommand.Parameters.Add("@COMPANY_ID", System.Data.SqlDbType.Int).Value = intCOMPANY_ID
