@@ -67,7 +67,8 @@ Partial Friend NotInheritable Class clsDbSALESMAN
                 "[HIGH5] = @HIGH5, " & _
                 "[PERCENT5] = @PERCENT5, " & _
                 "[COMM_PER_SALE] = @COMM_PER_SALE, " & _
-                "[inactive] = @inactive"
+                "[inactive] = @inactive " & _
+                "WHERE [RECNUM] = @RECNUM"
 
             ' If scConnection has an active transaction, it must be the one passed here, or
             ' SqlClient refuses to execute the command.
