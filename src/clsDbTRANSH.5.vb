@@ -278,7 +278,8 @@ Partial Friend NotInheritable Class clsDbTRANSH
 					"[AUTH_NUM] = @AUTH_NUM, " & _
 					"[SERVER_ID] = @SERVER_ID, " & _
 					"[SYNC_TOKEN] = @SYNC_TOKEN, " & _
-					"[SYNC_NEW_REC] = @SYNC_NEW_REC"
+					"[SYNC_NEW_REC] = @SYNC_NEW_REC " & _
+				"WHERE [RECNUM] = @RECNUM"
 			
 			'Create command
 			Using scmUpdate As New SqlCommand(strSql, scConnection, stTransaction)
