@@ -244,7 +244,7 @@ Partial Friend NotInheritable Class clsDbTRANSL
                 scCommand.Parameters.Add("@TYPE", SqlDbType.VarChar).Value = strTYPE
                 scCommand.Parameters.Add("@NOTES", SqlDbType.VarChar).Value = strNOTES
                 scCommand.Parameters.Add("@COST_TYPE", SqlDbType.Char).Value = strCOST_TYPE
-                scCommand.Parameters.Add("@STOCKFILE_PRICE", SqlDbType.Char).Value = decSTOCKFILE_PRICE
+                scCommand.Parameters.Add("@STOCKFILE_PRICE", SqlDbType.Decimal).Value = decSTOCKFILE_PRICE
                 scCommand.Parameters.Add("@GST_TYPE", SqlDbType.Char).Value = strGST_TYPE
                 scCommand.Parameters.Add("@POSITION", SqlDbType.Int).Value = intPOSITION
 
