@@ -3,9 +3,9 @@ Imports System.Data.SqlClient
 Partial Friend NotInheritable Class clsDbTRANSL
 
     ''' <summary>
-    ''' Writes every column of TRANSL from typed arguments. Only DESC and the two sync values can
-    ''' become NULL; every other argument is written as given, and a Nothing string is not turned
-    ''' into DBNull. The connection must already be open and stays open; the caller owns it.
+    ''' Writes every column of the TRANSL row whose RECNUM matches, from typed arguments. Only DESC
+    ''' and the two sync values can become NULL; every other argument is written as given, and a
+    ''' Nothing string is not turned into DBNull. The connection must already be open and stays open; the caller owns it.
     ''' </summary>
     Friend Shared Sub Update(ByVal scConnection As SqlConnection, ByVal intRECNUM As Integer, ByVal intCOMPANY_ID As Integer, ByVal intBRANCH_ID As Integer, ByVal intID As Integer, ByVal intTRANSH_ID As Integer, ByVal intPRODDTL_ID As Integer, ByVal intGLCHART_ID As Integer, ByVal intACCOUNT_ID As Integer, ByVal intSALETYPE_ID As Integer, ByVal dtENT_DATE As DateTime, ByVal dtPOST_DATE As DateTime, ByVal shtYEAR As Int16, ByVal shtPERIOD As Int16, ByVal strDESC As String, ByVal decQTY As Decimal, ByVal decQTY_DEL_DOCKET As Decimal, ByVal decQTY_PRE_SOLD As Decimal, ByVal decQTY_LAYBY As Decimal, ByVal decQTY_BACK_ORDER As Decimal, ByVal decQTY_ORDERED As Decimal, ByVal decQTY_RECEIVED As Decimal, ByVal decQTY_CREDITED As Decimal, ByVal decHOURS_WORKED As Decimal, ByVal strUSE_PACK_QTY As String, ByVal intPACK_QTY As Integer, ByVal intORDERL_ID As Integer, ByVal strPRE_SOLD_FLAG As String, ByVal decRRP As Decimal, ByVal decUNIT_PRICE As Decimal, ByVal decAMOUNT As Decimal, ByVal decUNIT_COST As Decimal, ByVal decSALES_TAX As Decimal, ByVal decUNIT_TAX_COS As Decimal, ByVal decTAX_CLAIMABLE As Decimal, ByVal strDEPOSIT As String, ByVal decDEPOSIT_AMOUNT As Decimal, ByVal intDEPOSIT_ID As Integer, ByVal shtDEPOSIT_CR_TYPE As Int16, ByVal intORIGINAL_INV As Integer, ByVal strSOURCE As String, ByVal strTYPE As String, ByVal strNOTES As String, ByVal strRO_NOTES As String, ByVal intCR_INV_JOB_CARD As Integer, ByVal decTAX_DIFFERENCE As Decimal, ByVal decCOST_DIFFERENCE As Decimal, ByVal decTAX_ON_CRINV As Decimal, ByVal intVEHICLES_ID As Integer, ByVal strCOST_TYPE As String, ByVal intKIT As Integer, ByVal intPROMO_REC As Integer, ByVal decSHIPPING_COST As Decimal, ByVal decDUTY As Decimal, ByVal strFILLED As String, ByVal shtPUMP As Int16, ByVal decSTOCKFILE_PRICE As Decimal, ByVal strCONTROL_NUMBER As String, ByVal strGST_TYPE As String, ByVal intFOR_BRANCH As Integer, ByVal intWRECKTRH_ID As Integer, ByVal intWRECKTRl_ID As Integer, ByVal intBO_RECEIVE_ID As Integer, ByVal intSUBLET_ID As Integer, ByVal strFORCE_GST As String, ByVal intRECON_REC As Integer, ByVal intPOSITION As Integer, ByVal decFOREIGN_AMOUNT As Decimal, ByVal decHOLDBACK_AMT As Decimal, ByVal decCLAIM_AMT As Decimal, ByVal decBONUS_AMT As Decimal, ByVal intJOBCODE_ID As Integer, ByVal intReconL_ID As Integer, ByVal intBackOrd_TransL As Integer, ByVal strSERIAL_NO As String, ByVal intLOYALTY_POINTS As Integer, ByVal strLOYALTY_ACC_OR_RED As String, ByVal strPARTS_ALLOCATED As String, ByVal strFOR_SVC_CLAIM As String, ByVal strFOR_BILLBACK As String, ByVal strBILLBACK_REASON As String, ByVal strRoyRel_Approv_No As String, ByVal decRoyRel_AgreedAmt As Decimal, ByVal decUnit_Price_Orig As Decimal, ByVal intSYNC_TOKEN As System.Nullable(Of Integer), ByVal intSYNC_NEW_REC As System.Nullable(Of Integer))
 
@@ -95,7 +95,8 @@ Partial Friend NotInheritable Class clsDbTRANSL
                 "[RoyRel_AgreedAmt] = @RoyRel_AgreedAmt, " & _
                 "[Unit_Price_Orig] = @Unit_Price_Orig, " & _
                 "[SYNC_TOKEN] = @SYNC_TOKEN, " & _
-                "[SYNC_NEW_REC] = @SYNC_NEW_REC"
+                "[SYNC_NEW_REC] = @SYNC_NEW_REC " & _
+                "WHERE [RECNUM] = @RECNUM"
 
         ' Any failure inside this block comes back as an ApplicationException naming the table,
         ' with the original error kept as InnerException.
