@@ -103,7 +103,8 @@ Partial Friend NotInheritable Class clsDbTRANSL
                     ", [RoyRel_AgreedAmt] = @RoyRel_AgreedAmt" & _
                     ", [Unit_Price_Orig] = @Unit_Price_Orig" & _
                     ", [SYNC_TOKEN] = @SYNC_TOKEN" & _
-                    ", [SYNC_NEW_REC] = @SYNC_NEW_REC"
+                    ", [SYNC_NEW_REC] = @SYNC_NEW_REC" & _
+                    " WHERE [RECNUM] = @RECNUM"
 
             Using scCommand As New SqlCommand(strSqlString, scConnection, stTransaction)
 
