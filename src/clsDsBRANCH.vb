@@ -58,7 +58,7 @@ Friend Class clsDsBRANCH
             Dim ds As DataSet = New DataSet()
             ' The schema goes into a scratch DataSet first, so BRANCH can be rebuilt as the typed
             ' clsDtBRANCH rather than a plain DataTable.
-            ds.ReadXmlSchema(New XmlTextReader(New System.IO.StringReader(strSchema)))
+            ds.ReadXmlSchema(New XmlTextReader(New System.IO.StringReader(strSchema)) With {.XmlResolver = Nothing})
             If Not (ds.Tables("BRANCH") Is Nothing) Then
                 MyBase.Tables.Add(New clsDbBRANCH.clsDtBRANCH(ds.Tables("BRANCH")))
             End If
@@ -73,7 +73,7 @@ Friend Class clsDsBRANCH
             Me.Merge(ds, False, System.Data.MissingSchemaAction.Add)
             Me.InitVars()
         Else
-            Me.ReadXmlSchema(New XmlTextReader(New System.IO.StringReader(strSchema)))
+            Me.ReadXmlSchema(New XmlTextReader(New System.IO.StringReader(strSchema)) With {.XmlResolver = Nothing})
         End If
         ' Row data is read only after the schema is in place, so the values land in existing
         ' columns.
