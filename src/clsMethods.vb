@@ -19,7 +19,7 @@ Public Class clsMethods
         Dim intColCount As Integer = dtTable.Columns.Count
         Dim dr As DataRow
         For i As Integer = 0 To intColCount - 1
-            strCSV.Append("""" & dtTable.Columns(i).ColumnName.ToString & """")
+            strCSV.Append("""" & dtTable.Columns(i).ColumnName.ToString.Replace("""", """""") & """")
             If i = intColCount - 1 Then
                 strCSV.Append(" ")
             Else
