@@ -91,7 +91,7 @@ Partial Class frmRivetInvoices
         '
         Me.UltraExplorerBar1.Dock = System.Windows.Forms.DockStyle.Fill
         UltraExplorerBarItem1.Key = "Export Invoices To Excel"
-        Appearance1.Image = My.Resources.Resources.DefaultButton
+        Appearance1.Image = My.Resources.Resources.ActiveButton
         UltraExplorerBarItem1.Settings.AppearancesLarge.ActiveAppearance = Appearance1
         Appearance2.Image = My.Resources.Resources.DefaultButton
         UltraExplorerBarItem1.Settings.AppearancesLarge.Appearance = Appearance2
