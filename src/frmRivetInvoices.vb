@@ -86,6 +86,9 @@ Public Class frmRivetInvoices
             If ex.Message.Contains("it is being used by another process.") Then
                 MessageBox.Show("Unable to replace file. Please close Excel file then try again.", "Information")
                 UltraGridExcelExporter1 = New UltraGridExcelExporter
+            Else
+                MsgBox(ex.ToString)
+                UltraGridExcelExporter1 = New UltraGridExcelExporter
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -185,9 +188,9 @@ Public Class frmRivetInvoices
                     Me.Cursor = Cursors.WaitCursor
 
                     If gridView.ActiveRow IsNot Nothing Then
-                        ' Zero or one selected row passes this check. With no selection, the Excel
-                        ' export gets an empty table.
-                        If gridView.Selected.Rows.Count > 1 Then
+                        ' Only a single selected group-by row passes this check, so the Excel
+                        ' export always gets that group's invoices.
+                        If gridView.Selected.Rows.Count <> 1 OrElse Not gridView.Selected.Rows(0).IsGroupByRow Then
                             MessageBox.Show("Please choose a record!", "Information")
                         Else
                             Dim dt As DataTable = CreateDataTableFromSelectedRows()
@@ -210,6 +213,7 @@ Public Class frmRivetInvoices
                         MessageBox.Show("Please choose a record!", "Information")
                     End If
                 Catch ex As Exception
+                    MsgBox(ex.ToString)
                 Finally
                     Me.Cursor = Cursors.Default
                 End Try
@@ -243,6 +247,7 @@ Public Class frmRivetInvoices
                         MessageBox.Show("Please choose a record!", "Information")
                     End If
                 Catch ex As Exception
+                    MsgBox(ex.ToString)
                 Finally
                     Me.Cursor = Cursors.Default
                 End Try

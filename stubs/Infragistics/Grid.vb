@@ -405,6 +405,12 @@ Namespace Infragistics.Win.UltraWinGrid
             End Get
         End Property
 
+        Default Public ReadOnly Property Item(index As Integer) As UltraGridRow
+            Get
+                Return List(index)
+            End Get
+        End Property
+
         Public Function GetEnumerator() As RowEnumerator
             Return New RowEnumerator(List)
         End Function
