@@ -42,8 +42,15 @@ Public Class frmSettings
         Try
 
             'check branch
-            If cboBranch.SelectedIndex = 0 Then
+            If cboBranch.SelectedIndex <= 0 Then
                 MessageBox.Show("Please select Branch", "Information")
+                Exit Sub
+            End If
+
+            ' This check runs before the branch globals below are updated, so nothing changes
+            ' when it fails.
+            If cboGarneTec.SelectedIndex = 0 Then
+                MessageBox.Show("Please select GarneTec Account", "Information")
                 Exit Sub
             End If
 
@@ -52,13 +59,6 @@ Public Class frmSettings
 
             g_AppSettings.BranchID = g_intBranchID
             g_AppSettings.BranchDesc = g_strBranchDesc
-
-            ' If this check fails, the branch globals above are already updated but nothing is
-            ' persisted.
-            If cboGarneTec.SelectedIndex = 0 Then
-                MessageBox.Show("Please select GarneTec Account", "Information")
-                Exit Sub
-            End If
 
             g_intGarneTecID = CType(cboGarneTec.SelectedValue, Integer)
 
