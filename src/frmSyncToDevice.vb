@@ -23,6 +23,8 @@ Public Class frmSyncToDevice
                 UltraExplorerBar1.Groups(0).Enabled = True
             Else
                 UltraExplorerBar1.Groups(0).Enabled = False
+                lblStatus.Text = "Waiting for device... Try to re-plug in the device..."
+                lblStatus.ForeColor = Color.Black
                 ' The connect result is not checked here. The next tick's call sees whether it
                 ' took.
                 mdlStartUp.x_rapi.Connect()
@@ -30,6 +32,7 @@ Public Class frmSyncToDevice
             End If
         Catch ex As Exception
             MessageBox.Show("Error: CheckConnection " & ex.Message)
+            tmrSync.Enabled = True
         End Try
     End Sub
 
