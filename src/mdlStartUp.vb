@@ -107,7 +107,7 @@ Module mdlStartUp
 
         blnIsOK = ImportQuotes()
 
-        blnIsOK = ImportQuoteDetails()
+        If blnIsOK Then blnIsOK = ImportQuoteDetails()
 
         If blnIsOK Then SyncQuotesToVeltaRio()
 
@@ -402,15 +402,16 @@ Module mdlStartUp
                         , New SqlClient.SqlParameter("@Synced", True) _
                         )
 
-                    Try
-                        p_tnSql.Commit()
-                    Catch ex As Exception
-                        Try
-                            p_tnSql.Rollback()
-                        Catch ex1 As Exception
-                        End Try
-                    End Try
                 Next
+
+                Try
+                    p_tnSql.Commit()
+                Catch ex As Exception
+                    Try
+                        p_tnSql.Rollback()
+                    Catch ex1 As Exception
+                    End Try
+                End Try
             End Using
             p_cnSql.Close()
         End Using
@@ -676,7 +677,7 @@ Module mdlStartUp
     Private Sub x_Activesync_Disconnect() Handles x_Activesync.Disconnect
         Try
             m_blnIsDeviceConnected = False
-            x_rapi.Dispose()
+            x_rapi.Disconnect()
             Application.DoEvents()
 
             ' ProgramStart is kept, so a disconnect before any sync is not recorded as

@@ -45,9 +45,13 @@ Namespace OpenNETCF.Desktop.Communication
             End Get
         End Property
 
-        ''' <summary>Drops the connection only: the object is used again after it.</summary>
-        Public Sub Dispose() Implements IDisposable.Dispose
+        ''' <summary>Drops the connection: Connect makes a new one.</summary>
+        Public Sub Disconnect()
             m_connected = False
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Disconnect()
         End Sub
 
         ''' <summary>
