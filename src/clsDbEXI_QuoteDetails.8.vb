@@ -128,7 +128,7 @@ Friend Class clsDsEXI_QuoteDetails
             Dim ds As System.Data.DataSet = New System.Data.DataSet
 
             ds.ReadXmlSchema(New System.Xml.XmlTextReader( _
-                                        New System.IO.StringReader(strSchema)))
+                                        New System.IO.StringReader(strSchema)) With {.XmlResolver = Nothing})
 
             ' If the stream has no table with this name, nothing is added and the field ends up
             ' Nothing after InitVars.
@@ -149,7 +149,7 @@ Friend Class clsDsEXI_QuoteDetails
 
         Else
 
-            Me.ReadXmlSchema(New System.Xml.XmlTextReader(New System.IO.StringReader(strSchema)))
+            Me.ReadXmlSchema(New System.Xml.XmlTextReader(New System.IO.StringReader(strSchema)) With {.XmlResolver = Nothing})
 
         End If
 

@@ -42,7 +42,7 @@ Friend Class clsDsEXI_Quotes
         Dim strSchema As String = CType(info.GetValue("XmlSchema", GetType(String)), String)
         If (Me.DetermineSchemaSerializationMode(info, context) = SchemaSerializationMode.IncludeSchema) Then
             Dim ds As DataSet = New DataSet()
-            ds.ReadXmlSchema(New XmlTextReader(New System.IO.StringReader(strSchema)))
+            ds.ReadXmlSchema(New XmlTextReader(New System.IO.StringReader(strSchema)) With {.XmlResolver = Nothing})
             ' The schema's table is wrapped in the typed table so its rows become clsDrEXI_Quotes.
             ' If the schema has no EXI_Quotes table, InitVars leaves the field as Nothing.
             If (Not (ds.Tables("EXI_Quotes")) Is Nothing) Then
@@ -59,7 +59,7 @@ Friend Class clsDsEXI_Quotes
             Me.Merge(ds, False, System.Data.MissingSchemaAction.Add)
             Me.InitVars()
         Else
-            Me.ReadXmlSchema(New XmlTextReader(New System.IO.StringReader(strSchema)))
+            Me.ReadXmlSchema(New XmlTextReader(New System.IO.StringReader(strSchema)) With {.XmlResolver = Nothing})
         End If
         ' Row data is loaded only after the schema is in place, because the data needs columns to
         ' land in.

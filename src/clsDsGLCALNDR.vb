@@ -44,7 +44,7 @@ Friend Class clsDsGLCALNDR
         ' class before merging, so the field gets a typed instance rather than a plain DataTable.
         If (DetermineSchemaSerializationMode(info, context) = SchemaSerializationMode.IncludeSchema) Then
             Dim ds As DataSet = New DataSet()
-            ds.ReadXmlSchema(New XmlTextReader(New System.IO.StringReader(strSchema)))
+            ds.ReadXmlSchema(New XmlTextReader(New System.IO.StringReader(strSchema)) With {.XmlResolver = Nothing})
             If (Not (ds.Tables("GLCALNDR")) Is Nothing) Then
                 Tables.Add(New clsDbGLCALNDR.clsDtGLCALNDR(ds.Tables("GLCALNDR")))
             End If
@@ -59,7 +59,7 @@ Friend Class clsDsGLCALNDR
             Me.Merge(ds, False, System.Data.MissingSchemaAction.Add)
             Me.InitVars()
         Else
-            Me.ReadXmlSchema(New XmlTextReader(New System.IO.StringReader(strSchema)))
+            Me.ReadXmlSchema(New XmlTextReader(New System.IO.StringReader(strSchema)) With {.XmlResolver = Nothing})
         End If
         ' Row data is loaded only after the schema is in place, on both branches.
         Me.GetSerializationData(info, context)

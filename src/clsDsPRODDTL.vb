@@ -43,7 +43,7 @@ Friend Class clsDsPRODDTL
         Dim strSchema As String = CType(info.GetValue("XmlSchema", GetType(String)),String)
         If (Me.DetermineSchemaSerializationMode(info, context) = Global.System.Data.SchemaSerializationMode.IncludeSchema) Then
             Dim ds As Global.System.Data.DataSet = New Global.System.Data.DataSet()
-            ds.ReadXmlSchema(New Global.System.Xml.XmlTextReader(New Global.System.IO.StringReader(strSchema)))
+            ds.ReadXmlSchema(New Global.System.Xml.XmlTextReader(New Global.System.IO.StringReader(strSchema)) With {.XmlResolver = Nothing})
             ' If the serialized schema has no PRODDTL table, the field stays Nothing and the
             ' PRODDTL property returns Nothing.
             If (Not (ds.Tables("PRODDTL")) Is Nothing) Then
@@ -60,7 +60,7 @@ Friend Class clsDsPRODDTL
             Me.Merge(ds, false, Global.System.Data.MissingSchemaAction.Add)
             Me.InitVars
         Else
-            Me.ReadXmlSchema(New Global.System.Xml.XmlTextReader(New Global.System.IO.StringReader(strSchema)))
+            Me.ReadXmlSchema(New Global.System.Xml.XmlTextReader(New Global.System.IO.StringReader(strSchema)) With {.XmlResolver = Nothing})
         End If
         ' Row data is loaded only after the schema is in place.
         Me.GetSerializationData(info, context)

@@ -384,7 +384,7 @@ Friend Class clsDsPRODUCT
 		If (DetermineSchemaSerializationMode(info, context) = SchemaSerializationMode.IncludeSchema) Then
 			
 			Dim ds As DataSet = New DataSet()
-			ds.ReadXmlSchema(New XmlTextReader(New System.IO.StringReader(strSchema)))
+			ds.ReadXmlSchema(New XmlTextReader(New System.IO.StringReader(strSchema)) With {.XmlResolver = Nothing})
 			
 			If (Not (ds.Tables("PRODUCT")) Is Nothing) Then
 				
@@ -404,7 +404,7 @@ Friend Class clsDsPRODUCT
 		
     Else
 			
-			ReadXmlSchema(New XmlTextReader(New System.IO.StringReader(strSchema)))
+			ReadXmlSchema(New XmlTextReader(New System.IO.StringReader(strSchema)) With {.XmlResolver = Nothing})
 			
 		End If
 		

@@ -45,7 +45,7 @@ Friend Class clsDsSALESMAN
         ' MissingSchemaAction.Add.
         If (Me.DetermineSchemaSerializationMode(info, context) = System.Data.SchemaSerializationMode.IncludeSchema) Then
             Dim ds As DataSet = New DataSet
-            ds.ReadXmlSchema(New System.Xml.XmlTextReader(New System.IO.StringReader(strSchema)))
+            ds.ReadXmlSchema(New System.Xml.XmlTextReader(New System.IO.StringReader(strSchema)) With {.XmlResolver = Nothing})
             If (Not (ds.Tables("SALESMAN")) Is Nothing) Then
                 MyBase.Tables.Add(New clsDbSALESMAN.clsDtSALESMAN(ds.Tables("SALESMAN")))
             End If
@@ -58,7 +58,7 @@ Friend Class clsDsSALESMAN
             Me.Merge(ds, False, System.Data.MissingSchemaAction.Add)
             Me.InitVars
         Else
-            Me.ReadXmlSchema(New System.Xml.XmlTextReader(New System.IO.StringReader(strSchema)))
+            Me.ReadXmlSchema(New System.Xml.XmlTextReader(New System.IO.StringReader(strSchema)) With {.XmlResolver = Nothing})
         End If
         ' Row data is loaded only after the schema exists, since it fills the tables set up above.
         Me.GetSerializationData(info, context)

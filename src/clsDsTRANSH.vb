@@ -442,7 +442,7 @@ Friend Class clsDsTRANSH
         ' else merges in.
         If (Me.DetermineSchemaSerializationMode(info, context) = SchemaSerializationMode.IncludeSchema) Then
             Dim ds As DataSet = New DataSet()
-            ds.ReadXmlSchema(New XmlTextReader(New System.IO.StringReader(strSchema)))
+            ds.ReadXmlSchema(New XmlTextReader(New System.IO.StringReader(strSchema)) With {.XmlResolver = Nothing})
             If (Not (ds.Tables("TRANSH")) Is Nothing) Then
                 Me.Tables.Add(New clsDbTRANSH.clsDtTRANSH(ds.Tables("TRANSH")))
             End If
@@ -458,7 +458,7 @@ Friend Class clsDsTRANSH
             Me.InitVars()
         Else
             ' With ExcludeSchema only the schema string is applied to this instance as it stands.
-            Me.ReadXmlSchema(New XmlTextReader(New System.IO.StringReader(strSchema)))
+            Me.ReadXmlSchema(New XmlTextReader(New System.IO.StringReader(strSchema)) With {.XmlResolver = Nothing})
         End If
         ' Rows are read only after the schema exists, so they land in the typed columns.
         Me.GetSerializationData(info, context)
