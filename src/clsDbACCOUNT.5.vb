@@ -131,7 +131,6 @@ Partial Friend NotInheritable Class clsDbACCOUNT
             ' added to or removed from this list needs the same change among the parameters, or
             ' SQL Server reports an undeclared or unsupplied parameter.
             strSQL = ("UPDATE [ACCOUNT] SET" & _
-                      " [RECNUM] = @RECNUM," & _
                       " [COMPANY_ID] = @COMPANY_ID," & _
                       " [BRANCH_ID] = @BRANCH_ID," & _
                       " [ID] = @ID," & _
@@ -247,10 +246,8 @@ Partial Friend NotInheritable Class clsDbACCOUNT
                     .Add("@ACAREA_ID", SqlDbType.Int).Value = intACAREA_ID
                     .Add("@ACGROUP_ID", SqlDbType.Int).Value = intACGROUP_ID
 
-                    ' Only CODE, DESC, DISPLAY_NAME, CODE2 and the two SYNC values turn Nothing
-                    ' into SQL NULL. Any other string argument left as Nothing gives a parameter
-                    ' with no value, which SqlClient treats as not supplied, and the command
-                    ' fails. Callers must pass a string, even an empty one, for those columns.
+                    ' CODE, DESC, DISPLAY_NAME, CODE2 and the two SYNC values turn Nothing into
+                    ' SQL NULL here; any other argument left as Nothing is sent as NULL below.
                     If (strCODE Is Nothing) Then
                         .Add("@CODE", SqlDbType.VarChar).Value = System.DBNull.Value
                     Else
@@ -387,6 +384,10 @@ Partial Friend NotInheritable Class clsDbACCOUNT
                     End If
 
                 End With
+
+                For Each p As SqlParameter In cmdUpdate.Parameters
+                    If p.Value Is Nothing Then p.Value = DBNull.Value
+                Next
 
                 ' The affected row count is discarded, so an UPDATE that matches no rows finishes
                 ' without error.

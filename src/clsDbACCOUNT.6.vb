@@ -15,7 +15,6 @@ Partial Friend NotInheritable Class clsDbACCOUNT
         ' Create SQL UPDATE query
         Const strUPDATE As String = _
             "UPDATE [ACCOUNT] SET " & _
-            "[RECNUM] = @RECNUM, " & _
             "[COMPANY_ID] = @COMPANY_ID, " & _
             "[BRANCH_ID] = @BRANCH_ID, " & _
             "[ID] = @ID, " & _
@@ -114,7 +113,8 @@ Partial Friend NotInheritable Class clsDbACCOUNT
             "[CO_EXT_ID] = @CO_EXT_ID, " & _
             "[SERVER_ERROR] = @SERVER_ERROR, " & _
             "[SYNC_TOKEN] = @SYNC_TOKEN, " & _
-            "[SYNC_NEW_REC] = @SYNC_NEW_REC"
+            "[SYNC_NEW_REC] = @SYNC_NEW_REC " & _
+            "WHERE [RECNUM] = @RECNUM"
 
         ' Wrap database calls in Try/Catch statements
         Try
@@ -123,17 +123,14 @@ Partial Friend NotInheritable Class clsDbACCOUNT
 
                 ' Add parameters
                 scCommand.Parameters.Add("@RECNUM", SqlDbType.Int).Value = intRECNUM
-                ' The UPDATE has no WHERE clause, so these values are written to every row of
-                ' ACCOUNT. GetDataRow, in turn, reads back only the first row returned.
                 scCommand.Parameters.Add("@COMPANY_ID", SqlDbType.Int).Value = CType(intCOMPANY_ID, Integer)
                 scCommand.Parameters.Add("@BRANCH_ID", SqlDbType.Int).Value = CType(intBRANCH_ID, Integer)
                 scCommand.Parameters.Add("@ID", SqlDbType.Int).Value = CType(intID, Integer)
                 scCommand.Parameters.Add("@ACAREA_ID", SqlDbType.Int).Value = CType(intACAREA_ID, Integer)
                 scCommand.Parameters.Add("@ACGROUP_ID", SqlDbType.Int).Value = CType(intACGROUP_ID, Integer)
-                ' Only CODE, DESC, DISPLAY_NAME and CODE2, plus the two Nullable sync values, turn
-                ' Nothing into DBNull. The other string arguments are used as given, so they must
-                ' not be Nothing. SqlClient does not send a parameter whose Value is Nothing, and
-                ' ExecuteNonQuery then fails because that parameter was not supplied.
+                ' CODE, DESC, DISPLAY_NAME and CODE2, plus the two Nullable sync values, turn
+                ' Nothing into DBNull here; any other argument left as Nothing is sent as DBNull
+                ' below.
                 If strCODE Is Nothing Then
                     scCommand.Parameters.Add("@CODE", SqlDbType.VarChar).Value = DBNull.Value
                 Else
@@ -262,6 +259,10 @@ Partial Friend NotInheritable Class clsDbACCOUNT
                 Else
                     scCommand.Parameters.Add("@SYNC_NEW_REC", SqlDbType.Int).Value = CType(intSYNC_NEW_REC, Integer)
                 End If
+
+                For Each p As SqlParameter In scCommand.Parameters
+                    If p.Value Is Nothing Then p.Value = DBNull.Value
+                Next
 
                 ' Execute SQL
                 scCommand.ExecuteNonQuery()

@@ -191,7 +191,7 @@ Partial Friend NotInheritable Class clsDbBRANCH
 		' Like the first Insert, this uses its own connection and cannot share a caller's
 		' transaction. Failures are wrapped the same way.
 		Try
-			Dim strSQL = "UPDATE [BRANCH] SET [RECNUM] = @RECNUM, [ID] = @ID, [DESC] = @DESC, [COMPANY_NAME] = @COMPANY_NAME, [TRADING_NAME] = @TRADING_NAME, [ADDRESS1] = @ADDRESS1, [ADDRESS2] = @ADDRESS2, [SUBURB] = @SUBURB, [STATE] = @STATE, [POSTCODE] = @POSTCODE, [PHONE] = @PHONE, [FAX] = @FAX, [EMAIL] = @EMAIL, [WEB] = @WEB, [ACN] = @ACN, [DEALER_LICENCE] = @DEALER_LICENCE, [ABN] = @ABN, [LOGO] = @LOGO, [MBR_NUMBER] = @MBR_NUMBER, [BGLOGO] = @BGLOGO, [SYNC_TOKEN] = @SYNC_TOKEN, [SYNC_NEW_REC] = @SYNC_NEW_REC"
+			Dim strSQL = "UPDATE [BRANCH] SET [ID] = @ID, [DESC] = @DESC, [COMPANY_NAME] = @COMPANY_NAME, [TRADING_NAME] = @TRADING_NAME, [ADDRESS1] = @ADDRESS1, [ADDRESS2] = @ADDRESS2, [SUBURB] = @SUBURB, [STATE] = @STATE, [POSTCODE] = @POSTCODE, [PHONE] = @PHONE, [FAX] = @FAX, [EMAIL] = @EMAIL, [WEB] = @WEB, [ACN] = @ACN, [DEALER_LICENCE] = @DEALER_LICENCE, [ABN] = @ABN, [LOGO] = @LOGO, [MBR_NUMBER] = @MBR_NUMBER, [BGLOGO] = @BGLOGO, [SYNC_TOKEN] = @SYNC_TOKEN, [SYNC_NEW_REC] = @SYNC_NEW_REC WHERE [RECNUM] = @RECNUM"
 			Using scConnection As New SqlConnection(g_strConnectionString)
 				scConnection.Open()
 				Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class clsDbBRANCH
 		' afterwards. It must not hold a pending local transaction, because no transaction can be
 		' bound to this command.
 		Try
-			Dim strSQL = "UPDATE [BRANCH] SET [RECNUM] = @RECNUM, [ID] = @ID, [DESC] = @DESC, [COMPANY_NAME] = @COMPANY_NAME, [TRADING_NAME] = @TRADING_NAME, [ADDRESS1] = @ADDRESS1, [ADDRESS2] = @ADDRESS2, [SUBURB] = @SUBURB, [STATE] = @STATE, [POSTCODE] = @POSTCODE, [PHONE] = @PHONE, [FAX] = @FAX, [EMAIL] = @EMAIL, [WEB] = @WEB, [ACN] = @ACN, [DEALER_LICENCE] = @DEALER_LICENCE, [ABN] = @ABN, [LOGO] = @LOGO, [MBR_NUMBER] = @MBR_NUMBER, [BGLOGO] = @BGLOGO, [SYNC_TOKEN] = @SYNC_TOKEN, [SYNC_NEW_REC] = @SYNC_NEW_REC"
+			Dim strSQL = "UPDATE [BRANCH] SET [ID] = @ID, [DESC] = @DESC, [COMPANY_NAME] = @COMPANY_NAME, [TRADING_NAME] = @TRADING_NAME, [ADDRESS1] = @ADDRESS1, [ADDRESS2] = @ADDRESS2, [SUBURB] = @SUBURB, [STATE] = @STATE, [POSTCODE] = @POSTCODE, [PHONE] = @PHONE, [FAX] = @FAX, [EMAIL] = @EMAIL, [WEB] = @WEB, [ACN] = @ACN, [DEALER_LICENCE] = @DEALER_LICENCE, [ABN] = @ABN, [LOGO] = @LOGO, [MBR_NUMBER] = @MBR_NUMBER, [BGLOGO] = @BGLOGO, [SYNC_TOKEN] = @SYNC_TOKEN, [SYNC_NEW_REC] = @SYNC_NEW_REC WHERE [RECNUM] = @RECNUM"
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 				scCommand.Parameters.Add("@RECNUM", SqlDbType.Int).Value = intRECNUM
 				scCommand.Parameters.Add("@ID", SqlDbType.Int).Value = intID

@@ -179,14 +179,14 @@ Friend NotInheritable Class clsDbGLCALNDR
 	#Region " UPDATE.Manual"
 	
 	''' <summary>
-	''' Writes every column from the arguments, RECNUM included. U_CLOSED follows the same
+	''' Writes every column but RECNUM, which picks the row, from the arguments. U_CLOSED follows the same
 	''' Nothing-to-DBNull rule as Insert.
 	''' </summary>
 	Friend Shared Sub Update(intRECNUM As Int32, intCOMPANY_ID As Int32, intBRANCH_ID As Int32, shtYEAR As Int16, shtPERIOD As Int16, dtSTART_DATE As DateTime, dtEND_DATE As DateTime, strCLOSED As String, strU_CLOSED As String, decDAYS_FOR_PERIOD As Decimal)
 
 		Try
 			Dim strSql As String
-			strSql = "UPDATE [GLCALNDR] SET [RECNUM] = @RECNUM, [COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, [YEAR] = @YEAR, [PERIOD] = @PERIOD, [START_DATE] = @START_DATE, [END_DATE] = @END_DATE, [CLOSED] = @CLOSED, [U_CLOSED] = @U_CLOSED, [DAYS_FOR_PERIOD] = @DAYS_FOR_PERIOD WHERE [RECNUM] = @RECNUM"
+			strSql = "UPDATE [GLCALNDR] SET [COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, [YEAR] = @YEAR, [PERIOD] = @PERIOD, [START_DATE] = @START_DATE, [END_DATE] = @END_DATE, [CLOSED] = @CLOSED, [U_CLOSED] = @U_CLOSED, [DAYS_FOR_PERIOD] = @DAYS_FOR_PERIOD WHERE [RECNUM] = @RECNUM"
 
 			Using scConnection As New System.Data.SqlClient.SqlConnection(g_strConnectionString)
 				scConnection.Open()
@@ -285,7 +285,7 @@ Friend NotInheritable Class clsDbGLCALNDR
 
 		Try
 			Dim strSql As String
-			strSql = "UPDATE [GLCALNDR] SET [RECNUM] = @RECNUM, [COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, [YEAR] = @YEAR, [PERIOD] = @PERIOD, [START_DATE] = @START_DATE, [END_DATE] = @END_DATE, [CLOSED] = @CLOSED, [U_CLOSED] = @U_CLOSED, [DAYS_FOR_PERIOD] = @DAYS_FOR_PERIOD WHERE [RECNUM] = @RECNUM"
+			strSql = "UPDATE [GLCALNDR] SET [COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, [YEAR] = @YEAR, [PERIOD] = @PERIOD, [START_DATE] = @START_DATE, [END_DATE] = @END_DATE, [CLOSED] = @CLOSED, [U_CLOSED] = @U_CLOSED, [DAYS_FOR_PERIOD] = @DAYS_FOR_PERIOD WHERE [RECNUM] = @RECNUM"
 
 			Using scCommand As New System.Data.SqlClient.SqlCommand(strSql, scConnection)
 				scCommand.Parameters.Add("@RECNUM", SqlDbType.Int).Value = intRECNUM
@@ -366,7 +366,7 @@ Friend NotInheritable Class clsDbGLCALNDR
 
 		Try
 			Dim strSql As String
-			strSql = "UPDATE [GLCALNDR] SET [RECNUM] = @RECNUM, [COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, [YEAR] = @YEAR, [PERIOD] = @PERIOD, [START_DATE] = @START_DATE, [END_DATE] = @END_DATE, [CLOSED] = @CLOSED, [U_CLOSED] = @U_CLOSED, [DAYS_FOR_PERIOD] = @DAYS_FOR_PERIOD WHERE [RECNUM] = @RECNUM"
+			strSql = "UPDATE [GLCALNDR] SET [COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, [YEAR] = @YEAR, [PERIOD] = @PERIOD, [START_DATE] = @START_DATE, [END_DATE] = @END_DATE, [CLOSED] = @CLOSED, [U_CLOSED] = @U_CLOSED, [DAYS_FOR_PERIOD] = @DAYS_FOR_PERIOD WHERE [RECNUM] = @RECNUM"
 
 			Using scCommand As New System.Data.SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 				scCommand.Parameters.Add("@RECNUM", SqlDbType.Int).Value = intRECNUM

@@ -60,7 +60,6 @@ Partial Friend NotInheritable Class clsDbPRODDTL
         Dim strSQL As String
         'Update a record in the PRODDTL table.
         strSQL = "UPDATE [PRODDTL] SET " & _
-                   "[RECNUM] = @RECNUM, " & _
                    "[COMPANY_ID] = @COMPANY_ID, " & _
                    "[BRANCH_ID] = @BRANCH_ID, " & _
                    "[ID] = @ID, " & _
@@ -102,7 +101,8 @@ Partial Friend NotInheritable Class clsDbPRODDTL
                    "[PRICE6] = @PRICE6, " & _
                    "[PRICE7] = @PRICE7, " & _
                    "[SYNC_TOKEN] = @SYNC_TOKEN, " & _
-                   "[SYNC_NEW_REC] = @SYNC_NEW_REC"
+                   "[SYNC_NEW_REC] = @SYNC_NEW_REC " & _
+                   "WHERE [RECNUM] = @RECNUM"
 
         Try
             ' Opens a connection of its own from g_strConnectionString for this one statement. The
@@ -288,7 +288,6 @@ Partial Friend NotInheritable Class clsDbPRODDTL
         Dim strSQL As String
         'Update a record in the PRODDTL table.
         strSQL = "UPDATE [PRODDTL] SET " & _
-                   "[RECNUM] = @RECNUM, " & _
                    "[COMPANY_ID] = @COMPANY_ID, " & _
                    "[BRANCH_ID] = @BRANCH_ID, " & _
                    "[ID] = @ID, " & _
@@ -330,7 +329,8 @@ Partial Friend NotInheritable Class clsDbPRODDTL
                    "[PRICE6] = @PRICE6, " & _
                    "[PRICE7] = @PRICE7, " & _
                    "[SYNC_TOKEN] = @SYNC_TOKEN, " & _
-                   "[SYNC_NEW_REC] = @SYNC_NEW_REC"
+                   "[SYNC_NEW_REC] = @SYNC_NEW_REC " & _
+                   "WHERE [RECNUM] = @RECNUM"
 
         Try
 

@@ -136,7 +136,6 @@ Partial Friend NotInheritable Class clsDbPRODUCT
             ' Parameters are bound by name, so these clauses need not follow the order of the
             ' Add calls. Every placeholder here still needs a matching Add below.
             strSQL = "UPDATE [PRODUCT] SET " & _
-                    "[RECNUM] = @RECNUM, " & _
                     "[COMPANY_ID] = @COMPANY_ID, " & _
                     "[BRANCH_ID] = @BRANCH_ID, " & _
                     "[ID] = @ID, " & _
@@ -199,7 +198,7 @@ Partial Friend NotInheritable Class clsDbPRODUCT
                     "[SERVER_ERROR] = @SERVER_ERROR, " & _
                     "[SYNC_TOKEN] = @SYNC_TOKEN, " & _
                     "[SYNC_NEW_REC] = @SYNC_NEW_REC" & _
-                    ""
+                    " WHERE [RECNUM] = @RECNUM"
 
             ' No Size, Precision or Scale is set on any parameter, so each is inferred from
             ' the value passed. For example, a Decimal of 12.50 is sent with precision 4 and

@@ -85,7 +85,6 @@ Partial Friend NotInheritable Class clsDbPRODUCT
 		Try
 			Const strSqlStatement As String = _
 			 "UPDATE [PRODUCT] SET " & _
-			  "[RECNUM] = @RECNUM, " & _
 			  "[COMPANY_ID] = @COMPANY_ID, " & _
 			  "[BRANCH_ID] = @BRANCH_ID, " & _
 			  "[ID] = @ID, " & _

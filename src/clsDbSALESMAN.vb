@@ -173,10 +173,10 @@ Partial Friend NotInheritable Class clsDbSALESMAN
     ''' Updates a record in the "SALESMAN" table.
     ''' </summary>
     Friend Shared Sub Update(ByVal intRECNUM As Int32, ByVal intCOMPANY_ID As Int32, ByVal intBRANCH_ID As Int32, ByVal intID As Int32, ByVal strCODE As String, ByVal strNAME As String, ByVal strTYPE As String, ByVal decCOMM_PERCENT As Decimal, ByVal strCOMM_TYPE As String, ByVal decLOW1 As Decimal, ByVal decHIGH1 As Decimal, ByVal decPERCENT1 As Decimal, ByVal decLOW2 As Decimal, ByVal decHIGH2 As Decimal, ByVal decPERCENT2 As Decimal, ByVal decLOW3 As Decimal, ByVal decHIGH3 As Decimal, ByVal decPERCENT3 As Decimal, ByVal decLOW4 As Decimal, ByVal decHIGH4 As Decimal, ByVal decPERCENT4 As Decimal, ByVal decLOW5 As Decimal, ByVal decHIGH5 As Decimal, ByVal decPERCENT5 As Decimal, ByVal decCOMM_PER_SALE As Decimal, ByVal strinactive As String)
-        ' Every column, including RECNUM and ID, is written from the arguments, so each one must
-        ' be supplied.
+        ' Every column but RECNUM, which picks the row, is written from the arguments, so each
+        ' one must be supplied.
         Try
-            Const strSQL As String = "UPDATE [SALESMAN] SET [RECNUM] = @RECNUM, [COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, [ID] = @ID, [CODE] = @CODE, [NAME] = @NAME, [TYPE] = @TYPE, [COMM_PERCENT] = @COMM_PERCENT, [COMM_TYPE] = @COMM_TYPE, [LOW1] = @LOW1, [HIGH1] = @HIGH1, [PERCENT1] = @PERCENT1, [LOW2] = @LOW2, [HIGH2] = @HIGH2, [PERCENT2] = @PERCENT2, [LOW3] = @LOW3, [HIGH3] = @HIGH3, [PERCENT3] = @PERCENT3, [LOW4] = @LOW4, [HIGH4] = @HIGH4, [PERCENT4] = @PERCENT4, [LOW5] = @LOW5, [HIGH5] = @HIGH5, [PERCENT5] = @PERCENT5, [COMM_PER_SALE] = @COMM_PER_SALE, [inactive] = @inactive WHERE [RECNUM] = @RECNUM"
+            Const strSQL As String = "UPDATE [SALESMAN] SET [COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, [ID] = @ID, [CODE] = @CODE, [NAME] = @NAME, [TYPE] = @TYPE, [COMM_PERCENT] = @COMM_PERCENT, [COMM_TYPE] = @COMM_TYPE, [LOW1] = @LOW1, [HIGH1] = @HIGH1, [PERCENT1] = @PERCENT1, [LOW2] = @LOW2, [HIGH2] = @HIGH2, [PERCENT2] = @PERCENT2, [LOW3] = @LOW3, [HIGH3] = @HIGH3, [PERCENT3] = @PERCENT3, [LOW4] = @LOW4, [HIGH4] = @HIGH4, [PERCENT4] = @PERCENT4, [LOW5] = @LOW5, [HIGH5] = @HIGH5, [PERCENT5] = @PERCENT5, [COMM_PER_SALE] = @COMM_PER_SALE, [inactive] = @inactive WHERE [RECNUM] = @RECNUM"
             ' Opens a fresh connection for this call and releases it at End Using, outside any
             ' transaction the caller may hold.
             Using scConnection As New SqlConnection(g_strConnectionString)
@@ -270,7 +270,7 @@ Partial Friend NotInheritable Class clsDbSALESMAN
         ' Runs on the caller's open connection, which is never closed or disposed here. It has no
         ' transaction argument, so it cannot run on a connection with a pending local transaction.
         Try
-            Const strSQL As String = "UPDATE [SALESMAN] SET [RECNUM] = @RECNUM, [COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, [ID] = @ID, [CODE] = @CODE, [NAME] = @NAME, [TYPE] = @TYPE, [COMM_PERCENT] = @COMM_PERCENT, [COMM_TYPE] = @COMM_TYPE, [LOW1] = @LOW1, [HIGH1] = @HIGH1, [PERCENT1] = @PERCENT1, [LOW2] = @LOW2, [HIGH2] = @HIGH2, [PERCENT2] = @PERCENT2, [LOW3] = @LOW3, [HIGH3] = @HIGH3, [PERCENT3] = @PERCENT3, [LOW4] = @LOW4, [HIGH4] = @HIGH4, [PERCENT4] = @PERCENT4, [LOW5] = @LOW5, [HIGH5] = @HIGH5, [PERCENT5] = @PERCENT5, [COMM_PER_SALE] = @COMM_PER_SALE, [inactive] = @inactive WHERE [RECNUM] = @RECNUM"
+            Const strSQL As String = "UPDATE [SALESMAN] SET [COMPANY_ID] = @COMPANY_ID, [BRANCH_ID] = @BRANCH_ID, [ID] = @ID, [CODE] = @CODE, [NAME] = @NAME, [TYPE] = @TYPE, [COMM_PERCENT] = @COMM_PERCENT, [COMM_TYPE] = @COMM_TYPE, [LOW1] = @LOW1, [HIGH1] = @HIGH1, [PERCENT1] = @PERCENT1, [LOW2] = @LOW2, [HIGH2] = @HIGH2, [PERCENT2] = @PERCENT2, [LOW3] = @LOW3, [HIGH3] = @HIGH3, [PERCENT3] = @PERCENT3, [LOW4] = @LOW4, [HIGH4] = @HIGH4, [PERCENT4] = @PERCENT4, [LOW5] = @LOW5, [HIGH5] = @HIGH5, [PERCENT5] = @PERCENT5, [COMM_PER_SALE] = @COMM_PER_SALE, [inactive] = @inactive WHERE [RECNUM] = @RECNUM"
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.Parameters.Add("@RECNUM", System.Data.SqlDbType.Int).Value = intRECNUM
                 scCommand.Parameters.Add("@COMPANY_ID", System.Data.SqlDbType.Int).Value = intCOMPANY_ID

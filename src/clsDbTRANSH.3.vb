@@ -265,13 +265,12 @@ Partial Friend NotInheritable Class clsDbTRANSH
         ' Overwrites every column of the row whose RECNUM matches. A caller changing one field
         ' must still pass the current value of every other field, because 0, an empty string or
         ' any other value is written exactly as given, not skipped. Only DESC, SYNC_TOKEN and
-        ' SYNC_NEW_REC can be set to NULL through this routine. RECNUM appears in both SET and
-        ' WHERE with the same value, so the key itself never changes here. Square brackets let
+        ' SYNC_NEW_REC can be set to NULL through this routine. RECNUM only picks the row in the
+        ' WHERE clause, so the key itself never changes here. Square brackets let
         ' column names that are T-SQL keywords, such as DESC, stand in the statement.
         Dim strSQL As String = "" & _
             "UPDATE [TRANSH] " & _
-            "SET [RECNUM] = @RECNUM, " & _
-                "[ID] = @ID, " & _
+            "SET [ID] = @ID, " & _
                 "[ACCOUNT_ID] = @ACCOUNT_ID, " & _
                 "[SALESMAN_ID] = @SALESMAN_ID, " & _
                 "[COMPANY_ID] = @COMPANY_ID, " & _

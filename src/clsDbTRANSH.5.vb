@@ -152,8 +152,7 @@ Partial Friend NotInheritable Class clsDbTRANSH
 		Try
 			'Build sql
 			strSql = "UPDATE [TRANSH] " & _
-				"SET [RECNUM] = @RECNUM, " & _
-					"[ID] = @ID, " & _
+				"SET [ID] = @ID, " & _
 					"[ACCOUNT_ID] = @ACCOUNT_ID, " & _
 					"[SALESMAN_ID] = @SALESMAN_ID, " & _
 					"[COMPANY_ID] = @COMPANY_ID, " & _

@@ -93,12 +93,10 @@ Partial Friend NotInheritable Class clsDbTRANSL
 
         Try
             ' Every @name in this text must have a matching Parameters.Add below, or the server
-            ' rejects the statement because a parameter was not supplied. The WHERE clause and the
-            ' SET list both use @RECNUM, so RECNUM is written back with its own value and the key
-            ' of the row never changes.
+            ' rejects the statement because a parameter was not supplied. @RECNUM only picks the
+            ' row in the WHERE clause, so the key of the row never changes.
             Dim strSQL As String = _
                 "UPDATE [TRANSL] SET " & _
-                 "[RECNUM] = @RECNUM, " & _
                  "[COMPANY_ID] = @COMPANY_ID, " & _
                  "[BRANCH_ID] = @BRANCH_ID, " & _
                  "[ID] = @ID, " & _
@@ -191,8 +189,8 @@ Partial Friend NotInheritable Class clsDbTRANSL
                 csCn.Open()
 
                 Using csCmd As New SqlClient.SqlCommand(strSQL, csCn)
-                    ' This one value both picks the row in the WHERE clause and fills the RECNUM
-                    ' column, so it must be the record number of an existing row.
+                    ' This value picks the row in the WHERE clause, so it must be the record
+                    ' number of an existing row.
                     csCmd.Parameters.Add("@RECNUM", SqlDbType.Int).Value = intRECNUM
                     csCmd.Parameters.Add("@COMPANY_ID", SqlDbType.Int).Value = intCOMPANY_ID
                     csCmd.Parameters.Add("@BRANCH_ID", SqlDbType.Int).Value = intBRANCH_ID

@@ -11,7 +11,6 @@ Partial Friend NotInheritable Class clsDbTRANSL
 
         ' Command-text
         Const cmSql As String = "UPDATE [TRANSL] SET " & _
-                "[RECNUM] = @RECNUM, " & _
                 "[COMPANY_ID] = @COMPANY_ID, " & _
                 "[BRANCH_ID] = @BRANCH_ID, " & _
                 "[ID] = @ID, " & _

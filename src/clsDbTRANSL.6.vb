@@ -19,8 +19,7 @@ Partial Friend NotInheritable Class clsDbTRANSL
             ' must change together. A name without a parameter fails at execution with an
             ' undeclared variable error.
             strSqlString = "UPDATE [TRANSL]" & _
-                    " SET [RECNUM] = @RECNUM" & _
-                    ", [COMPANY_ID] = @COMPANY_ID" & _
+                    " SET [COMPANY_ID] = @COMPANY_ID" & _
                     ", [BRANCH_ID] = @BRANCH_ID" & _
                     ", [ID] = @ID" & _
                     ", [TRANSH_ID] = @TRANSH_ID" & _
