@@ -23,7 +23,7 @@ Friend NotInheritable Class clsDbGLSYS
                         command.Transaction = transaction
                         ' The column name goes into the SQL text itself, so it must name an
                         ' existing GLSYS column.
-                        strSQL = "Select " & strFiledName & " FROM GLSYS WHERE [BRANCH_ID] = @BranchID"
+                        strSQL = "Select " & strFiledName & " FROM GLSYS WITH (UPDLOCK, HOLDLOCK) WHERE [BRANCH_ID] = @BranchID"
 
                         command.CommandText = strSQL
                         command.Parameters.Clear()
