@@ -153,7 +153,7 @@ Partial Class frmSettings
         '
         Me.UltraExplorerBar1.Dock = System.Windows.Forms.DockStyle.Fill
         UltraExplorerBarItem1.Key = "Save"
-        Appearance3.Image = My.Resources.Resources.DefaultButton
+        Appearance3.Image = My.Resources.Resources.ActiveButton
         UltraExplorerBarItem1.Settings.AppearancesLarge.ActiveAppearance = Appearance3
         Appearance4.Image = My.Resources.Resources.DefaultButton
         UltraExplorerBarItem1.Settings.AppearancesLarge.Appearance = Appearance4

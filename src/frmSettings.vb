@@ -49,7 +49,7 @@ Public Class frmSettings
 
             ' This check runs before the branch globals below are updated, so nothing changes
             ' when it fails.
-            If cboGarneTec.SelectedIndex = 0 Then
+            If cboGarneTec.SelectedIndex <= 0 Then
                 MessageBox.Show("Please select GarneTec Account", "Information")
                 Exit Sub
             End If
