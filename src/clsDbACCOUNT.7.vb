@@ -535,7 +535,7 @@ Partial Friend NotInheritable Class clsDbACCOUNT
 
             ' This throws inside the Try, so the caller receives it wrapped by the general Catch
             ' below, with "Invalid ORDER BY clause." on the inner exception.
-            If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
+            If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", System.Text.RegularExpressions.RegexOptions.IgnoreCase)) Then
                 Throw New ApplicationException("Invalid ORDER BY clause.")
             End If
 
@@ -958,7 +958,7 @@ Partial Friend NotInheritable Class clsDbACCOUNT
 
             ' The ORDER BY text is checked after the filter names, so when both are bad the
             ' parameter-name error is reported. In either case nothing is sent to the server.
-            If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
+            If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", System.Text.RegularExpressions.RegexOptions.IgnoreCase)) Then
                 Throw New ApplicationException("Invalid ORDER BY clause.")
             End If
 

@@ -193,23 +193,22 @@ Partial Friend NotInheritable Class clsDbBRANCH
 
 			Dim strSql As String
 
-			' Only word characters, square brackets, whitespace, commas and dots pass. "[SUBURB]
-			' DESC, [ID]" is accepted, while a quote, semicolon, hyphen or parenthesis is
-			' rejected. The text is spliced into the SQL rather than passed as a parameter, so
+			' Only column names separated by commas, each optionally followed by ASC or DESC, pass.
+			' "[SUBURB] DESC, [ID]" is accepted; quotes, semicolons, hyphens, parentheses and other
+			' words are rejected. The text is spliced into the SQL rather than a parameter, so
 			' this check is all that stands between the caller's string and the statement.
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
 
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
 			End If
 
-			' strOrderBy must name at least one column. Nothing skips the check above and an empty
-			' string matches it. Either leaves "ORDER BY " with no columns, which SQL Server
-			' rejects, and that error comes back wrapped in the ApplicationException below.
+			' Nothing or an empty strOrderBy passes the check above and adds no ORDER BY, so the
+			' rows come back in whatever order SQL Server returns them.
 			strSql = "SELECT" & _
 			" [RECNUM], [ID], [DESC], [COMPANY_NAME], [TRADING_NAME], [ADDRESS1], [ADDRESS2], [SUBURB], [STATE], [POSTCODE], [PHONE], [FAX], [EMAIL], [WEB], [ACN], [DEALER_LICENCE], [ABN], [LOGO], [MBR_NUMBER], [BGLOGO], [SYNC_TOKEN], [SYNC_NEW_REC]" & _
 			" FROM [BRANCH]" & _
-			" ORDER BY " & strOrderBy
+			If(String.IsNullOrWhiteSpace(strOrderBy), "", " ORDER BY " & strOrderBy)
 
 			Using cmCommand As New SqlCommand(strSql, scConnection, stTransaction)
 
@@ -327,7 +326,7 @@ Partial Friend NotInheritable Class clsDbBRANCH
 	ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtBRANCH
 
 		' Exact-match filtering as in GetDataTable, then sorted by strOrderBy. The sort text must
-		' pass the character check and name at least one column.
+		' pass the same check; Nothing or an empty string leaves the rows unsorted.
 		Dim dtData As clsDtBRANCH
 
 		Try	 'To retrieve the required data
@@ -362,7 +361,7 @@ Partial Friend NotInheritable Class clsDbBRANCH
 
 			' The ORDER BY check runs inside the Try, so its ApplicationException is wrapped again
 			' by the Catch below and reaches the caller as the InnerException.
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
 
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
@@ -370,7 +369,7 @@ Partial Friend NotInheritable Class clsDbBRANCH
 
 			' ORDER BY has to follow WHERE in T-SQL, which is why it is appended only after the
 			' criteria.
-			strSql &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSql &= " ORDER BY " & strOrderBy
 
 			Using cmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 
@@ -496,7 +495,7 @@ Partial Friend NotInheritable Class clsDbBRANCH
 	ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtBRANCH
 
 		' Same filtering as GetDataTableLike, then sorted by strOrderBy, which must pass the same
-		' character check and name at least one column.
+		' check; Nothing or an empty string leaves the rows unsorted.
 		Dim dtData As clsDtBRANCH
 
 		Try	 'To retrieve the required data
@@ -539,13 +538,13 @@ Partial Friend NotInheritable Class clsDbBRANCH
 
 			' As in GetDataTableSort, this check sits inside the Try, so a rejected sort text
 			' arrives as the InnerException of the outer ApplicationException.
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
 
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
 			End If
 
-			strSql &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSql &= " ORDER BY " & strOrderBy
 
 			Using cmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 
@@ -644,7 +643,7 @@ Partial Friend NotInheritable Class clsDbBRANCH
 
 			Dim strSql As String
 
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
 
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
@@ -653,7 +652,7 @@ Partial Friend NotInheritable Class clsDbBRANCH
 			strSql = "SELECT" & _
 			" [RECNUM], [ID], [DESC], [COMPANY_NAME], [TRADING_NAME], [ADDRESS1], [ADDRESS2], [SUBURB], [STATE], [POSTCODE], [PHONE], [FAX], [EMAIL], [WEB], [ACN], [DEALER_LICENCE], [ABN], [LOGO], [MBR_NUMBER], [BGLOGO], [SYNC_TOKEN], [SYNC_NEW_REC]" & _
 			" FROM [BRANCH]" & _
-			" ORDER BY " & strOrderBy
+			If(String.IsNullOrWhiteSpace(strOrderBy), "", " ORDER BY " & strOrderBy)
 
 			Using cmCommand As New SqlCommand(strSql, scConnection, stTransaction)
 
@@ -769,7 +768,7 @@ Partial Friend NotInheritable Class clsDbBRANCH
 	ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsBRANCH
 
 		' Exact-match filtering as in GetDataSet, then sorted. ORDER BY is appended after WHERE
-		' and must name at least one column.
+		' only when strOrderBy is not Nothing or empty.
 		Dim dsData As clsDsBRANCH
 
 		Try	 'To retrieve the required data
@@ -802,13 +801,13 @@ Partial Friend NotInheritable Class clsDbBRANCH
 
 			End If
 
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
 
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
 			End If
 
-			strSql &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSql &= " ORDER BY " & strOrderBy
 
 			Using cmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 
@@ -934,7 +933,7 @@ Partial Friend NotInheritable Class clsDbBRANCH
 	ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsBRANCH
 
 		' Pattern-match filtering as in GetDataSetLike, then sorted by strOrderBy under the same
-		' character check.
+		' check.
 		Dim dsData As clsDsBRANCH
 
 		Try	 'To retrieve the required data
@@ -975,13 +974,13 @@ Partial Friend NotInheritable Class clsDbBRANCH
 
 			End If
 
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
 
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
 			End If
 
-			strSql &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSql &= " ORDER BY " & strOrderBy
 
 			Using cmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 

@@ -298,15 +298,14 @@ Partial Friend NotInheritable Class clsDbIDSYS
                                             ByVal scConnection As SqlClient.SqlConnection, _
                                             ByVal stTransaction As SqlClient.SqlTransaction) As clsDtIDSYS
         Try
-            ' The pattern accepts letters, digits, underscore, whitespace, brackets, commas and
-            ' dots. So "[BRANCH_ID] DESC, RECNUM" passes, while quotes, semicolons, dashes and
-            ' parentheses are refused. Nothing skips the check and an empty string passes it. Both
-            ' leave a bare ORDER BY that the server rejects, which is reported through the wrapped
-            ' exception below.
+            ' The pattern accepts only column names separated by commas, each optionally followed
+            ' by ASC or DESC. So "[BRANCH_ID] DESC, RECNUM" passes, while quotes, semicolons,
+            ' dashes, parentheses and other words are refused. Nothing skips the check and an
+            ' empty string passes it; both leave out the ORDER BY, so the rows are unsorted.
             Dim strSQL As String
 
             ' Allow only column names, brackets, commas and sort keywords in the ORDER BY clause
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             ' Build SELECT
             strSQL = "SELECT [RECNUM], [PRODUCT_ID], [PROMOH_ID], [PRODGRP_ID], [PAYTYPES_ID], " & _
@@ -327,7 +326,7 @@ Partial Friend NotInheritable Class clsDbIDSYS
                     "[SUPPORT_ID], [SUPPEVNT_ID], [SUPSOLN_ID], [PAYWORK_ID], [PAYHOUR_ID], [PAYAUTHH_ID], " & _
                     "[PAYAUTHL_ID], [PRODCAT_ID], [VML_ID] " & _
                     "FROM [IDSYS] " & _
-                    "ORDER BY " & strOrderBy
+                    If(String.IsNullOrWhiteSpace(strOrderBy), "", "ORDER BY " & strOrderBy)
 
             Using cmSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 Using daTable As New SqlClient.SqlDataAdapter(cmSelect)

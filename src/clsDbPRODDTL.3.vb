@@ -419,8 +419,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
 
     ''' <summary>
     ''' Returns all rows ordered by strOrderBy, which is placed into the SQL text as given. An empty
-    ''' or Nothing clause passes the check but leaves ORDER BY with no column, and the server
-    ''' rejects it.
+    ''' or Nothing clause passes the check and leaves out ORDER BY, so the rows are unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtPRODDTL
 
@@ -431,7 +430,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
                 "[CURRENT_COST], [DONT_REORDER], [WEEKS_COVER], [MAXIMUM], [MINIMUM], [LAST_PRICE_UPD], [QTY_ON_HAND], [QTY_IN_KITS], [QTY_ON_ORDER], [QTY_RESERVED], [QTY_PRE_SOLD], " & _
                 "[QTY_ON_LAYBY], [QTY_DEL_DOCKET], [QTY_STOCKTAKE], [STAKE_COUNTED], [PRICE2], [PRICE3], [PRICE4], [COST2], [COST3], [STOCKORDERCOST], [QTY_RETURNED], " & _
                 "[QTY_BACKORDER], [QTY_BO_PEND], [INACTIVE], [DT_LASTUPDATED], [LAST_COST_UPD], [PRICE5], [PRICE6], [PRICE7], [SYNC_TOKEN], [SYNC_NEW_REC] FROM [PRODDTL] " & _
-                "ORDER BY " & strOrderBy & ""
+                If(String.IsNullOrWhiteSpace(strOrderBy), "", "ORDER BY " & strOrderBy)
 
             ' Only column names, brackets, commas, periods and spaces may form the sort clause
             If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid sort clause: " & strOrderBy)

@@ -33,11 +33,11 @@ Partial Friend NotInheritable Class clsDbPRODDTL
             ' there is no WHERE clause and every row is returned.
             If (lstrConds.Count > 0) Then lstrSQL &= " WHERE " & Join(lstrConds.ToArray, " AND ")
 
-            ' The pattern admits only word characters, square brackets, whitespace, commas and
-            ' dots, e.g. "[ITEM_CODE] DESC, [ID]". Quotes, semicolons, dashes and parentheses are
-            ' rejected, because this text is joined into the SQL rather than passed as a
-            ' parameter.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+            ' The pattern admits only column names separated by commas, each optionally followed
+            ' by ASC or DESC, e.g. "[ITEM_CODE] DESC, [ID]". Quotes, semicolons, dashes,
+            ' parentheses and other words are rejected, because this text is joined into the SQL
+            ' rather than passed as a parameter.
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             If Not String.IsNullOrWhiteSpace(strOrderBy) Then lstrSQL &= " ORDER BY " & strOrderBy
 
@@ -171,7 +171,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
 
             If (lstrConds.Count > 0) Then lstrSQL &= " WHERE " & Join(lstrConds.ToArray, " AND ")
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             If Not String.IsNullOrWhiteSpace(strOrderBy) Then lstrSQL &= " ORDER BY " & strOrderBy
 
@@ -262,7 +262,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
 
             ' Checked before the SQL is built, since the sort text goes straight into the
             ' statement.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             Dim lstrSQL As String = "SELECT [RECNUM], [COMPANY_ID], [BRANCH_ID], [ID], [PRODUCT_ID], [ITEM_CODE], [LOCATION1], [LOCATION2], [RETAIL_PRICE], [AVERAGE_COST], [LAST_COST], [CURRENT_COST], [DONT_REORDER], [WEEKS_COVER], [MAXIMUM], [MINIMUM], [LAST_PRICE_UPD], [QTY_ON_HAND], [QTY_IN_KITS], [QTY_ON_ORDER], [QTY_RESERVED], [QTY_PRE_SOLD], [QTY_ON_LAYBY], [QTY_DEL_DOCKET], [QTY_STOCKTAKE], [STAKE_COUNTED], [PRICE2], [PRICE3], [PRICE4], [COST2], [COST3], [STOCKORDERCOST], [QTY_RETURNED], [QTY_BACKORDER], [QTY_BO_PEND], [INACTIVE], [DT_LASTUPDATED], [LAST_COST_UPD], [PRICE5], [PRICE6], [PRICE7], [SYNC_TOKEN], [SYNC_NEW_REC] FROM [PRODDTL]" & If(String.IsNullOrWhiteSpace(strOrderBy), "", " ORDER BY " & strOrderBy)
 
@@ -371,7 +371,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
 
             If (lstrConds.Count > 0) Then lstrSQL &= " WHERE " & Join(lstrConds.ToArray, " AND ")
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             If Not String.IsNullOrWhiteSpace(strOrderBy) Then lstrSQL &= " ORDER BY " & strOrderBy
 
@@ -490,7 +490,7 @@ Partial Friend NotInheritable Class clsDbPRODDTL
 
             If (lstrConds.Count > 0) Then lstrSQL &= " WHERE " & Join(lstrConds.ToArray, " AND ")
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             If Not String.IsNullOrWhiteSpace(strOrderBy) Then lstrSQL &= " ORDER BY " & strOrderBy
 

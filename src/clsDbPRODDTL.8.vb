@@ -90,14 +90,14 @@ Partial Friend NotInheritable Class clsDbPRODDTL
             If lstrWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
             End If
-            ' A sort expression cannot be passed as a parameter, so it may contain only word
-            ' characters, whitespace, commas, square brackets and dots, e.g. "[BRANCH_ID],
-            ' ITEM_CODE DESC". Quotes, semicolons, dashes and parentheses are rejected before any
-            ' command is built.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s,\[\]\.]*$") Then
+            ' A sort expression cannot be passed as a parameter, so it may contain only column
+            ' names separated by commas, each optionally followed by ASC or DESC, e.g.
+            ' "[BRANCH_ID], ITEM_CODE DESC". Quotes, semicolons, dashes, parentheses and other
+            ' words are rejected before any command is built.
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", RegexOptions.IgnoreCase) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.Parameters.AddRange(aspParams)
@@ -199,10 +199,10 @@ Partial Friend NotInheritable Class clsDbPRODDTL
             End If
             ' Same whitelist as GetDataSetSort. It runs after the WHERE clause is built but before
             ' any command exists, so an invalid sort expression never reaches the server.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s,\[\]\.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", RegexOptions.IgnoreCase) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.Parameters.AddRange(aspParams)

@@ -354,14 +354,14 @@ Partial Friend NotInheritable Class clsDbSALESMAN
 
         Try
             Dim strSql As String
-            ' Allows only word characters, whitespace, square brackets, commas and periods, for
-            ' example "[NAME], [CODE] DESC". Quotes, semicolons, parentheses and hyphens are
+            ' Allows only comma-separated column names, each optionally followed by ASC or DESC,
+            ' e.g. "[NAME], [CODE] DESC". Quotes, semicolons, parentheses, hyphens and other words are
             ' rejected before the text is joined into the SQL. The ArgumentException is raised
             ' inside the Try, so callers receive it wrapped in an ApplicationException.
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
-            ' strOrderBy is appended verbatim after ORDER BY. Nothing skips the pattern check
-            ' above.
-            strSql = "SELECT [RECNUM], [COMPANY_ID], [BRANCH_ID], [ID], [CODE], [NAME], [TYPE], [COMM_PERCENT], [COMM_TYPE], [LOW1], [HIGH1], [PERCENT1], [LOW2], [HIGH2], [PERCENT2], [LOW3], [HIGH3], [PERCENT3], [LOW4], [HIGH4], [PERCENT4], [LOW5], [HIGH5], [PERCENT5], [COMM_PER_SALE], [inactive] FROM [SALESMAN] ORDER BY " & strOrderBy
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
+            ' strOrderBy is appended verbatim after ORDER BY. Nothing or an empty string adds no
+            ' ORDER BY.
+            strSql = "SELECT [RECNUM], [COMPANY_ID], [BRANCH_ID], [ID], [CODE], [NAME], [TYPE], [COMM_PERCENT], [COMM_TYPE], [LOW1], [HIGH1], [PERCENT1], [LOW2], [HIGH2], [PERCENT2], [LOW3], [HIGH3], [PERCENT3], [LOW4], [HIGH4], [PERCENT4], [LOW5], [HIGH5], [PERCENT5], [COMM_PER_SALE], [inactive] FROM [SALESMAN]" & If(String.IsNullOrWhiteSpace(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             Using cnMain As New SqlClient.SqlConnection(mdlDeclaration.g_strConnectionString)
                 cnMain.Open()
@@ -457,8 +457,8 @@ Partial Friend NotInheritable Class clsDbSALESMAN
             End If
             ' The sort expression is checked after the filter is built but before any connection
             ' is opened, so a rejected expression never reaches the server.
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
-            strSql &= " ORDER BY " & strOrderBy
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSql &= " ORDER BY " & strOrderBy
 
             Using cnMain As New SqlClient.SqlConnection(mdlDeclaration.g_strConnectionString)
                 cnMain.Open()
@@ -562,10 +562,9 @@ Partial Friend NotInheritable Class clsDbSALESMAN
                      " WHERE ", _
                      Join(strFields.ToArray(), " AND "))
             End If
-            ' Same allowed characters as GetDataTableSort: word characters, whitespace, brackets,
-            ' commas and periods.
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
-            strSql &= " ORDER BY " & strOrderBy
+            ' Same sort-text check as GetDataTableSort.
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSql &= " ORDER BY " & strOrderBy
 
             Using cnMain As New SqlClient.SqlConnection(mdlDeclaration.g_strConnectionString)
                 cnMain.Open()

@@ -110,16 +110,15 @@ Partial Friend NotInheritable Class clsDbTRANSL
         strConditionSeparator = " AND "
       Next spParam
 
-      ' Sort text may only hold word characters, square brackets, whitespace, commas and dots.
-      ' "[POST_DATE] DESC, [RECNUM]" passes, but a quote, semicolon, parenthesis or hyphen throws.
-      ' An empty string also throws, since the pattern needs at least one character.
+      ' Sort text may only hold column names separated by commas, each optionally followed by
+      ' ASC or DESC. "[POST_DATE] DESC, [RECNUM]" passes, but a quote, semicolon, parenthesis,
+      ' hyphen or other word throws.
       If strOrderBy IsNot Nothing AndAlso _
-          Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") _
+          Not Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", RegexOptions.IgnoreCase) _
           Then Throw New ApplicationException( _
               "Invalid sort order: " & strOrderBy)
-      ' A Nothing sort skips the check above but still appends " ORDER BY " with no expression.
-      ' The server then rejects the statement, and the error surfaces through the catch below.
-      strSQL &= " ORDER BY " & strOrderBy
+      ' Nothing or an empty sort text adds no ORDER BY, so the rows come back unsorted.
+      If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
 
       Using cmdTransactionData As New SqlCommand( _
           strSQL, scConnection)
@@ -262,10 +261,10 @@ Partial Friend NotInheritable Class clsDbTRANSL
       ' Same sort-text rule as in GetDataTableSort. Here the check runs after the parameter names
       ' have been checked.
       If strOrderBy IsNot Nothing AndAlso _
-          Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") _
+          Not Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", RegexOptions.IgnoreCase) _
           Then Throw New ApplicationException( _
               "Invalid sort order: " & strOrderBy)
-      strSQL &= " ORDER BY " & strOrderBy
+      If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
 
       Using cmdTransactionData As New SqlCommand( _
           strSQL, scConnection)
@@ -350,15 +349,15 @@ Partial Friend NotInheritable Class clsDbTRANSL
 
     Try
 
-      ' Here the sort text is checked before the SQL is built. A Nothing value still ends in "
-      ' ORDER BY " with nothing after it and fails on the server.
+      ' Here the sort text is checked before the SQL is built. Nothing or an empty value leaves
+      ' out the ORDER BY.
       If strOrderBy IsNot Nothing AndAlso _
-          Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") _
+          Not Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", RegexOptions.IgnoreCase) _
           Then Throw New ApplicationException( _
               "Invalid sort order: " & strOrderBy)
 
       Dim strSQL As String = "SELECT [RECNUM], [COMPANY_ID], [BRANCH_ID], [ID], [TRANSH_ID], [PRODDTL_ID], [GLCHART_ID], [ACCOUNT_ID], [SALETYPE_ID], [ENT_DATE], [POST_DATE], [YEAR], [PERIOD], [DESC], [QTY], [QTY_DEL_DOCKET], [QTY_PRE_SOLD], [QTY_LAYBY], [QTY_BACK_ORDER], [QTY_ORDERED], [QTY_RECEIVED], [QTY_CREDITED], [HOURS_WORKED], [USE_PACK_QTY], [PACK_QTY], [ORDERL_ID], [PRE_SOLD_FLAG], [RRP], [UNIT_PRICE], [AMOUNT], [UNIT_COST], [SALES_TAX], [UNIT_TAX_COS], [TAX_CLAIMABLE], [DEPOSIT], [DEPOSIT_AMOUNT], [DEPOSIT_ID], [DEPOSIT_CR_TYPE], [ORIGINAL_INV], [SOURCE], [TYPE], [NOTES], [RO_NOTES], [CR_INV_JOB_CARD], [TAX_DIFFERENCE], [COST_DIFFERENCE], [TAX_ON_CRINV], [VEHICLES_ID], [COST_TYPE], [KIT], [PROMO_REC], [SHIPPING_COST], [DUTY], [FILLED], [PUMP], [STOCKFILE_PRICE], [CONTROL_NUMBER], [GST_TYPE], [FOR_BRANCH], [WRECKTRH_ID], [WRECKTRl_ID], [BO_RECEIVE_ID], [SUBLET_ID], [FORCE_GST], [RECON_REC], [POSITION], [FOREIGN_AMOUNT], [HOLDBACK_AMT], [CLAIM_AMT], [BONUS_AMT], [JOBCODE_ID], [ReconL_ID], [BackOrd_TransL], [SERIAL_NO], [LOYALTY_POINTS], [LOYALTY_ACC_OR_RED], [PARTS_ALLOCATED], [FOR_SVC_CLAIM], [FOR_BILLBACK], [BILLBACK_REASON], [RoyRel_Approv_No], [RoyRel_AgreedAmt], [Unit_Price_Orig], [SYNC_TOKEN], [SYNC_NEW_REC] FROM [TRANSL]" _
-          & " ORDER BY " & strOrderBy
+          & If(String.IsNullOrWhiteSpace(strOrderBy), "", " ORDER BY " & strOrderBy)
 
       Using cmdTransactionData As New SqlCommand( _
           strSQL, scConnection)

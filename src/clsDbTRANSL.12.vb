@@ -293,14 +293,15 @@ Partial Friend NotInheritable Class clsDbTRANSL
 
         ' Pass only the column list, because ORDER BY is added to the command below. For example,
         ' "[POST_DATE] DESC, [RECNUM]" gives "... FROM [TRANSL] ORDER BY [POST_DATE] DESC,
-        ' [RECNUM]". Nothing or an empty string passes the check but leaves ORDER BY with no
-        ' columns, which the server rejects.
+        ' [RECNUM]". Nothing or an empty string passes the check and leaves out ORDER BY, so the
+        ' rows come back unsorted.
         Try
             ' Only plain column lists may be used for sorting:
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]*$") Then
-                ' The pattern allows only word characters, square brackets, whitespace, commas and
-                ' periods. So "[POST_DATE] DESC, RECNUM" passes, while any text with quotes,
-                ' semicolons, parentheses or hyphens is rejected before the command text is built.
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", RegexOptions.IgnoreCase) Then
+                ' The pattern allows only column names separated by commas, each optionally
+                ' followed by ASC or DESC. So "[POST_DATE] DESC, RECNUM" passes, while any text with
+                ' quotes, semicolons, parentheses, hyphens or other words is rejected before the
+                ' command text is built.
                 Throw New ApplicationException("Invalid sort column list: " & strOrderBy)
             End If
 
@@ -315,7 +316,7 @@ Partial Friend NotInheritable Class clsDbTRANSL
                 ", [FOREIGN_AMOUNT], [HOLDBACK_AMT], [CLAIM_AMT], [BONUS_AMT], [JOBCODE_ID], [ReconL_ID], [BackOrd_TransL], [SERIAL_NO], [LOYALTY_POINTS]" & _
                 ", [LOYALTY_ACC_OR_RED], [PARTS_ALLOCATED], [FOR_SVC_CLAIM], [FOR_BILLBACK], [BILLBACK_REASON], [RoyRel_Approv_No], [RoyRel_AgreedAmt]" & _
                 ", [Unit_Price_Orig], [SYNC_TOKEN], [SYNC_NEW_REC]" & _
-                " FROM [TRANSL] ORDER BY " & strOrderBy
+                " FROM [TRANSL]" & If(String.IsNullOrWhiteSpace(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             ' Retrieve the populated data:
             Using cmSelect As New SqlCommand(strCommand, scConnection, stTransaction)
@@ -487,15 +488,14 @@ Partial Friend NotInheritable Class clsDbTRANSL
             End If
 
             ' Only plain column lists may be used for sorting:
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]*$") Then
-                ' Same rule as the unfiltered overload: only word characters, brackets,
-                ' whitespace, commas and periods may appear in the sort list.
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", RegexOptions.IgnoreCase) Then
+                ' Same rule as the unfiltered overload: only column names, each optionally
+                ' followed by ASC or DESC, may appear in the sort list.
                 Throw New ApplicationException("Invalid sort column list: " & strOrderBy)
             End If
             ' ORDER BY must follow WHERE, so this is appended after the predicates. Pass only the
-            ' column list. Nothing or an empty string passes the check above but leaves ORDER BY
-            ' with no columns, which the server rejects.
-            strCommand &= " ORDER BY " & strOrderBy
+            ' column list. Nothing or an empty string passes the check above and adds no ORDER BY.
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strCommand &= " ORDER BY " & strOrderBy
 
 
             ' Retrieve the populated data:
