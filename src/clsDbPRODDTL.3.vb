@@ -52,7 +52,6 @@ Partial Friend NotInheritable Class clsDbPRODDTL
         Try
 
             Dim strSQL As String = "UPDATE [PRODDTL] SET " & _
-                    "[RECNUM] = @RECNUM, " & _
                     "[COMPANY_ID] = @COMPANY_ID, " & _
                     "[BRANCH_ID] = @BRANCH_ID, " & _
                     "[ID] = @ID, " & _

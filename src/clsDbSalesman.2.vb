@@ -42,7 +42,6 @@ Partial Friend NotInheritable Class clsDbSALESMAN
 
             'Set up the query.  Pass in just the fields, not the values as parameters.
             strSQL = "UPDATE [SALESMAN] SET " & _
-                "[RECNUM] = @RECNUM, " & _
                 "[COMPANY_ID] = @COMPANY_ID, " & _
                 "[BRANCH_ID] = @BRANCH_ID, " & _
                 "[ID] = @ID, " & _
