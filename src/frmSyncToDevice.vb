@@ -141,16 +141,16 @@ Public Class frmSyncToDevice
             ' Stopped on entry so a slow Connect or a message box cannot re-enter. Each branch
             ' re-enables it, and a status matching none leaves polling stopped.
             tmrSync.Enabled = False
-            If mdlDeclaration.g_DeviceSynchronised = mdlDeclaration.DeveiceConnStatus.Connected Then
+            If mdlDeclaration.g_DeviceSynchronised = mdlDeclaration.DeviceConnStatus.Connected Then
                 CheckConnection()
-            ElseIf mdlDeclaration.g_DeviceSynchronised = mdlDeclaration.DeveiceConnStatus.JustDisconnected Then
+            ElseIf mdlDeclaration.g_DeviceSynchronised = mdlDeclaration.DeviceConnStatus.JustDisconnected Then
 
                 UltraExplorerBar1.Groups(0).Enabled = False
                 lblStatus.Text = "Waiting for device... Try to re-plug in the device..."
                 lblStatus.ForeColor = Color.Black
                 tmrSync.Enabled = True
 
-            ElseIf mdlDeclaration.g_DeviceSynchronised = mdlDeclaration.DeveiceConnStatus.ProgramStart Then
+            ElseIf mdlDeclaration.g_DeviceSynchronised = mdlDeclaration.DeviceConnStatus.ProgramStart Then
 
                 ' At program start, polling slows from 1000 ms to 5000 ms.
                 tmrSync.Interval = 5000

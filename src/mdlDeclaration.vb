@@ -1,6 +1,6 @@
 Module mdlDeclaration
 
-    Public Enum DeveiceConnStatus
+    Public Enum DeviceConnStatus
         ProgramStart
         JustDisconnected
         Disconnected
@@ -16,7 +16,7 @@ Module mdlDeclaration
     ''' <summary>
     ''' Device connection state; it starts at ProgramStart rather than Disconnected.
     ''' </summary>
-    Public g_DeviceSynchronised As DeveiceConnStatus = DeveiceConnStatus.ProgramStart
+    Public g_DeviceSynchronised As DeviceConnStatus = DeviceConnStatus.ProgramStart
     Public g_blnHasStatusStripChanged As Boolean = False
     Public g_blnHasNewSyncFile As Boolean = False
 

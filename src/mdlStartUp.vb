@@ -66,7 +66,7 @@ Module mdlStartUp
         Try
             ' Setting Connected before the download makes the disconnect handler record
             ' JustDisconnected afterwards.
-            g_DeviceSynchronised = DeveiceConnStatus.Connected
+            g_DeviceSynchronised = DeviceConnStatus.Connected
 
             If blnSilent = False Then
                 m_frmWait = New frmWait("Downloading data from mobile. Please wait...", True)
@@ -683,10 +683,10 @@ Module mdlStartUp
             ' ProgramStart is kept, so a disconnect before any sync is not recorded as
             ' JustDisconnected.
             Select Case g_DeviceSynchronised
-                Case DeveiceConnStatus.ProgramStart
+                Case DeviceConnStatus.ProgramStart
                     'Do nothing
                 Case Else
-                    g_DeviceSynchronised = DeveiceConnStatus.JustDisconnected
+                    g_DeviceSynchronised = DeviceConnStatus.JustDisconnected
             End Select
 
         Catch ex As Exception

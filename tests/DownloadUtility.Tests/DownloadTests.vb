@@ -95,7 +95,7 @@ Public Class DownloadTests
         Assert.Empty(lstMessages)
         Assert.Empty(Directory.GetFiles(QuotesDir))
         Assert.Empty(Directory.GetFiles(DetailsDir))
-        Assert.Equal(DeveiceConnStatus.JustDisconnected, g_DeviceSynchronised)
+        Assert.Equal(DeviceConnStatus.JustDisconnected, g_DeviceSynchronised)
 
         ' Quote A: 3 x 12.345 = 37.04, tax 3.70, total 40.74 rounded to 40.75; the line without a
         ' product detail row is saved with zero amounts.
