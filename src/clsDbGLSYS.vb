@@ -6,11 +6,11 @@ Imports System.Data.SqlClient
 ''' </summary>
 Friend NotInheritable Class clsDbGLSYS
     ''' <summary>
-    ''' Reads counter strFiledName for the branch, stores it plus one, and returns the new value. It
+    ''' Reads counter strFieldName for the branch, stores it plus one, and returns the new value. It
     ''' returns -1 when the new value already appears as TRANSH.REF2, but the increment is still
     ''' committed. Example: 41 becomes 42, and 42 is returned, or -1 if REF2 '42' exists.
     ''' </summary>
-    Friend Shared Function GetIDByFieldName(ByVal intBranchID As Integer, ByVal strFiledName As String, ByVal strTableName As String) As Integer
+    Friend Shared Function GetIDByFieldName(ByVal intBranchID As Integer, ByVal strFieldName As String, ByVal strTableName As String) As Integer
         Dim intReturn As Integer = 0
         Try
 
@@ -23,7 +23,7 @@ Friend NotInheritable Class clsDbGLSYS
                         command.Transaction = transaction
                         ' The column name goes into the SQL text itself, so it must name an
                         ' existing GLSYS column.
-                        strSQL = "Select " & strFiledName & " FROM GLSYS WITH (UPDLOCK, HOLDLOCK) WHERE [BRANCH_ID] = @BranchID"
+                        strSQL = "Select " & strFieldName & " FROM GLSYS WITH (UPDLOCK, HOLDLOCK) WHERE [BRANCH_ID] = @BranchID"
 
                         command.CommandText = strSQL
                         command.Parameters.Clear()
@@ -32,7 +32,7 @@ Friend NotInheritable Class clsDbGLSYS
                         ' 1, and the UPDATE changes nothing. A NULL column value throws.
                         Dim tempReturn As Integer = CInt(command.ExecuteScalar())
                         intReturn = tempReturn + 1
-                        strSQL = "UPDATE GLSYS set " & strFiledName & " = @NewValue WHERE [BRANCH_ID] = @BranchID"
+                        strSQL = "UPDATE GLSYS set " & strFieldName & " = @NewValue WHERE [BRANCH_ID] = @BranchID"
 
                         command.CommandText = strSQL
                         command.Parameters.Clear()

@@ -432,10 +432,10 @@ Partial Friend NotInheritable Class clsDbIDSYS
 
 	'''<summary>
 	'''This function increment the current IDSYS Number of specific field, loading an ID Number for add new record
-	'''<param name="strFiledName">The field need be get a ID Number</param>
+	'''<param name="strFieldName">The field need be get a ID Number</param>
 	'''<param name="strTableName">The Table using ID Number</param>
 	'''</summary>
-	Friend Shared Function GetIDByFieldName(ByVal strFiledName As String, ByVal strTableName As String) As Integer
+	Friend Shared Function GetIDByFieldName(ByVal strFieldName As String, ByVal strTableName As String) As Integer
 		' Stays 0 only if an exception leaves before the first read. Otherwise it ends as the new
 		' ID or -1.
 		Dim iID As Integer = 0
@@ -450,10 +450,10 @@ Partial Friend NotInheritable Class clsDbIDSYS
 						scmdCommand.Connection = scNewConnect
 						scmdCommand.Transaction = stTranIDSYS
 						'this code increment current ID in IDSYS and get the Next ID for Current Record
-						strSQL = "Select " & strFiledName & " FROM IDSYS WITH (UPDLOCK, HOLDLOCK) WHERE [RECNUM] =(Select MIN(RECNUM) from IDSYS)"
+						strSQL = "Select " & strFieldName & " FROM IDSYS WITH (UPDLOCK, HOLDLOCK) WHERE [RECNUM] =(Select MIN(RECNUM) from IDSYS)"
 						' The read and the UPDATE both pick the row with the lowest RECNUM, so
 						' when IDSYS holds several rows they still read and write the same
-						' counter. strFiledName is placed into the SQL text as is, so it must be a
+						' counter. strFieldName is placed into the SQL text as is, so it must be a
 						' column name of IDSYS.
 						scmdCommand.CommandText = strSQL
 						' With Option Strict Off, an empty IDSYS table makes ExecuteScalar return
@@ -466,18 +466,18 @@ Partial Friend NotInheritable Class clsDbIDSYS
 						' throws OverflowException here.
 						iID = iCurrent + 1
 						'Update ID for Current Record at IDSYS Table
-						strSQL = "UPDATE IDSYS set " & strFiledName & " = " & iID & " where RECNUM = (Select MIN(RECNUM) from IDSYS)"
+						strSQL = "UPDATE IDSYS set " & strFieldName & " = " & iID & " where RECNUM = (Select MIN(RECNUM) from IDSYS)"
 						scmdCommand.CommandText = strSQL
 						scmdCommand.ExecuteNonQuery()
 						'Check on Table need ID
 						strSQL = "Select Count(ID) FROM " & strTableName & " WHERE [ID] =" & iID
 						scmdCommand.CommandText = strSQL
-						Dim iIDExits As Integer = scmdCommand.ExecuteScalar
+						Dim iIDExists As Integer = scmdCommand.ExecuteScalar
 						' The counter stays advanced when the ID is already taken. Example: the
 						' counter goes from 41 to 42, the table already has ID 42, the caller gets
 						' -1, and the next call tries 43. Callers must treat -1 as "no ID" and
 						' call again rather than insert with it.
-						If iIDExits > 0 Then
+						If iIDExists > 0 Then
 							iID = -1
 						End If
 						Try
