@@ -120,12 +120,12 @@ Partial Friend NotInheritable Class clsDbACCOUNT
         Dim dtTable As clsDtACCOUNT
 
         Try
-            ' Only letters, digits, underscore, whitespace, square brackets, commas and
-            ' periods are allowed, and there must be at least one character. Parentheses,
-            ' quotes, semicolons and dashes are rejected, so function calls cannot be used in
-            ' the sort. An empty string fails this test. Nothing throws here and is then
+            ' Only a list of column names separated by commas, each optionally followed by ASC
+            ' or DESC, is allowed, and there must be at least one column. Parentheses, quotes,
+            ' semicolons, dashes and other words are rejected, so function calls cannot be used
+            ' in the sort. An empty string fails this test. Nothing throws here and is then
             ' wrapped below.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]+$") Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^ *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)* *$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             ' The sort text is appended as written, so sorting on the DESC column needs
@@ -212,7 +212,7 @@ Partial Friend NotInheritable Class clsDbACCOUNT
             End If
             ' The sort text is checked after the WHERE clause is built but before anything
             ' reaches the server. An invalid sort therefore fails without running a query.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]+$") Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^ *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)* *$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             ' ORDER BY must come after WHERE, so the filter is assembled first.

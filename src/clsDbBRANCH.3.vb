@@ -16,14 +16,14 @@ Partial Friend NotInheritable Class clsDbBRANCH
     ' ------------------------------------------------------------------------------------------
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsBRANCH
         Try
-            ' The sort text is pasted straight into the SQL, so it may contain only letters,
-            ' digits, underscores, brackets, spaces, commas and dots. "[SUBURB], [ID] DESC"
-            ' passes. Text with a quote, semicolon, dash or parenthesis is rejected before any
-            ' connection is opened. An empty string also passes and leaves a bare ORDER BY, which
-            ' the server rejects. Nothing makes Regex.IsMatch throw. In every case the caller
-            ' receives the error wrapped in an ApplicationException.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-            Dim strSelectCmd As String = "SELECT [RECNUM], [ID], [DESC], [COMPANY_NAME], [TRADING_NAME], [ADDRESS1], [ADDRESS2], [SUBURB], [STATE], [POSTCODE], [PHONE], [FAX], [EMAIL], [WEB], [ACN], [DEALER_LICENCE], [ABN], [LOGO], [MBR_NUMBER], [BGLOGO], [SYNC_TOKEN], [SYNC_NEW_REC] FROM [BRANCH] ORDER BY " & strOrderBy
+            ' The sort text is pasted straight into the SQL, so it may contain only column names
+            ' separated by commas, each optionally followed by ASC or DESC. "[SUBURB], [ID] DESC"
+            ' passes. Text with a quote, semicolon, dash, parenthesis or other word is rejected
+            ' before any connection is opened. An empty string also passes and adds no ORDER BY.
+            ' Nothing makes Regex.IsMatch throw. In every case the caller receives the error
+            ' wrapped in an ApplicationException.
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+            Dim strSelectCmd As String = "SELECT [RECNUM], [ID], [DESC], [COMPANY_NAME], [TRADING_NAME], [ADDRESS1], [ADDRESS2], [SUBURB], [STATE], [POSTCODE], [PHONE], [FAX], [EMAIL], [WEB], [ACN], [DEALER_LICENCE], [ABN], [LOGO], [MBR_NUMBER], [BGLOGO], [SYNC_TOKEN], [SYNC_NEW_REC] FROM [BRANCH]" & If(String.IsNullOrWhiteSpace(strOrderBy), "", " ORDER BY " & strOrderBy)
             ' Each call opens and closes its own connection. If Fill throws, the Using still
             ' closes the connection before the error is wrapped.
             Using scConnection As New SqlClient.SqlConnection(g_strConnectionString)
@@ -107,10 +107,10 @@ Partial Friend NotInheritable Class clsDbBRANCH
                 strSelectCmd &= " WHERE " & Join(asParams.ToArray, " AND ")
             End If
             ' The sort is checked and appended only after the WHERE clause is built, because ORDER
-            ' BY must come last in the statement. The character rule is the same as in the
+            ' BY must come last in the statement. The check is the same as in the
             ' unfiltered overload.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-            strSelectCmd &= " ORDER BY " & strOrderBy
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSelectCmd &= " ORDER BY " & strOrderBy
             Using scConnection As New SqlClient.SqlConnection(g_strConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlClient.SqlCommand(strSelectCmd, scConnection)
@@ -188,9 +188,9 @@ Partial Friend NotInheritable Class clsDbBRANCH
                 strSelectCmd &= " WHERE " & Join(asParams.ToArray, " AND ")
             End If
             ' The sort goes after the WHERE clause because ORDER BY must come last. The same
-            ' character rule applies, and a rejected sort never opens a connection.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-            strSelectCmd &= " ORDER BY " & strOrderBy
+            ' check applies, and a rejected sort never opens a connection.
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSelectCmd &= " ORDER BY " & strOrderBy
             Using scConnection As New SqlClient.SqlConnection(g_strConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlClient.SqlCommand(strSelectCmd, scConnection)
@@ -439,9 +439,9 @@ Partial Friend NotInheritable Class clsDbBRANCH
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection) As clsDbBRANCH.clsDtBRANCH
         Try
             ' The sort text is checked before the command is built, so rejected text never reaches
-            ' the server. The character rule is the same as in GetDataSetSort.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-            Dim strSelectCmd As String = "SELECT [RECNUM], [ID], [DESC], [COMPANY_NAME], [TRADING_NAME], [ADDRESS1], [ADDRESS2], [SUBURB], [STATE], [POSTCODE], [PHONE], [FAX], [EMAIL], [WEB], [ACN], [DEALER_LICENCE], [ABN], [LOGO], [MBR_NUMBER], [BGLOGO], [SYNC_TOKEN], [SYNC_NEW_REC] FROM [BRANCH] ORDER BY " & strOrderBy
+            ' the server. The check is the same as in GetDataSetSort.
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+            Dim strSelectCmd As String = "SELECT [RECNUM], [ID], [DESC], [COMPANY_NAME], [TRADING_NAME], [ADDRESS1], [ADDRESS2], [SUBURB], [STATE], [POSTCODE], [PHONE], [FAX], [EMAIL], [WEB], [ACN], [DEALER_LICENCE], [ABN], [LOGO], [MBR_NUMBER], [BGLOGO], [SYNC_TOKEN], [SYNC_NEW_REC] FROM [BRANCH]" & If(String.IsNullOrWhiteSpace(strOrderBy), "", " ORDER BY " & strOrderBy)
             Using scCommand As New SqlClient.SqlCommand(strSelectCmd, scConnection)
                 Using sdaAdapter As New SqlClient.SqlDataAdapter(scCommand)
                     GetDataTableSort = New clsDbBRANCH.clsDtBRANCH

@@ -543,12 +543,12 @@ Partial Friend NotInheritable Class clsDbEXI_QuoteDetails
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtEXI_QuoteDetails
         Dim dtTable As clsDtEXI_QuoteDetails = Nothing
         Try
-            ' Only letters, digits, underscore, whitespace, square brackets, commas and dots may
+            ' Only column names separated by commas, each optionally followed by ASC or DESC, may
             ' appear. "[Quantity] DESC, ItemCode" passes, while anything with a quote, semicolon,
-            ' dash or parenthesis is rejected before a connection is opened. An empty string fails
-            ' the match. Nothing makes Regex.IsMatch throw ArgumentNullException, which is wrapped
-            ' like any other error.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]+$") Then
+            ' dash, parenthesis or other word is rejected before a connection is opened. An empty
+            ' string fails the match. Nothing makes Regex.IsMatch throw ArgumentNullException,
+            ' which is wrapped like any other error.
+            If Not Regex.IsMatch(strOrderBy, "^ *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)* *$", RegexOptions.IgnoreCase) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             'Sql statement
@@ -660,7 +660,7 @@ Partial Friend NotInheritable Class clsDbEXI_QuoteDetails
             ' This is the same sort check as the unfiltered overload. It runs after the WHERE
             ' clause is built but still before any connection is opened, so a bad sort expression
             ' never reaches the server.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "^ *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)* *$", RegexOptions.IgnoreCase) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             ' The expression goes into the SQL text as given. Column names in it are resolved by

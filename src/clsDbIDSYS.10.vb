@@ -59,12 +59,11 @@ Partial Friend NotInheritable Class clsDbIDSYS
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtIDSYS
         Try
             Dim strSQLSelect As String
-            ' The pattern admits only word characters, whitespace, square brackets, commas and
-            ' dots. So "[COMPANY_ID] DESC, [RECNUM]" and "IDSYS.RECNUM" pass, while quotes,
-            ' semicolons, parentheses and dashes are rejected. An empty string fails because +
-            ' needs at least one character. A string of only spaces passes here and fails at the
-            ' server instead.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]+$") Then
+            ' The pattern admits only column names separated by commas, each optionally followed
+            ' by ASC or DESC. So "[COMPANY_ID] DESC, [RECNUM]" and "IDSYS.RECNUM" pass, while
+            ' quotes, semicolons, parentheses, dashes and other words are rejected. An empty string
+            ' or a string of only spaces fails because at least one column name is required.
+            If Not Regex.IsMatch(strOrderBy, "^ *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)* *$", RegexOptions.IgnoreCase) Then
                 ' This throw sits inside the Try, so the generic Catch below wraps it again. The
                 ' caller gets an ApplicationException whose InnerException carries this message.
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
@@ -203,7 +202,7 @@ Partial Friend NotInheritable Class clsDbIDSYS
             End If
             ' This is the same check as in GetDataTableSort, with the same outcome for empty or
             ' space-only input.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "^ *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)* *$", RegexOptions.IgnoreCase) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             strSQLSelect &= " ORDER BY " & strOrderBy
@@ -331,7 +330,7 @@ Partial Friend NotInheritable Class clsDbIDSYS
             End If
             ' The sort text is validated after the filter is built and before the command is
             ' created, so a rejected sort never reaches the server.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "^ *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)* *$", RegexOptions.IgnoreCase) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             strSQLSelect &= " ORDER BY " & strOrderBy

@@ -14,19 +14,18 @@ Partial Friend NotInheritable Class clsDbIDSYS
     ''' </summary>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDsIDSYS
         Try
-            ' The pattern admits only word characters, whitespace, square brackets, commas and
-            ' periods. "[RECNUM] DESC, PRODUCT_ID" passes, while any text with quotes,
-            ' semicolons or parentheses is refused. An empty string also passes and leaves a
-            ' bare ORDER BY, which the server rejects. A Nothing value makes Regex.IsMatch
-            ' throw ArgumentNullException.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+            ' The pattern admits only column names separated by commas, each optionally followed
+            ' by ASC or DESC. "[RECNUM] DESC, PRODUCT_ID" passes, while any text with quotes,
+            ' semicolons, parentheses or other words is refused. An empty string also passes and
+            ' adds no ORDER BY. A Nothing value makes Regex.IsMatch throw ArgumentNullException.
+            If Not Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", RegexOptions.IgnoreCase) Then
                 ' This throw is inside the Try, so callers receive it wrapped in the
                 ' ApplicationException below, not as an ArgumentException.
                 Throw New ArgumentException("Invalid sort order: " & strOrderBy)
             End If
             Dim strSql As String = _
                 "SELECT [RECNUM], [PRODUCT_ID], [PROMOH_ID], [PRODGRP_ID], [PAYTYPES_ID], [SALESMAN_ID], [SHIFTH_ID], [TILL_ID], [DEPOSITS_ID], [ECMAKE_ID], [ECMODEL_ID], [ECGROUP_ID], [ECITEM_ID], [ORDERH_ID], [ORDERL_ID], [TAXTYPE_ID], [COMPANY_ID], [BRANCH_ID], [ACCOUNT_ID], [CONTACT_ID], [MATRIXH_ID], [MATRIXI_ID], [ACMATRIX_ID], [GLCHART_ID], [GLTRAN_ID], [STDJNLG_ID], [STDJNLH_ID], [STDJNL_ID], [TRANSB_ID], [TRANSH_ID], [TRANSL_ID], [JOURNALH_ID], [JOURNAL_ID], [GLGROUP_ID], [DEPT_ID], [FRANCHIS_ID], [BANK_ID], [BANK_FEE_ID], [BANRECH_ID], [BANKRECL_ID], [VEHICLE_ID], [PLGROUP_ID], [CHQ_DEP_ID], [ACGROUP_ID], [ACAREA_ID], [COURIER_ID], [MESSAGES_ID], [BANK_DEP_ID], [BANKRECO_ID], [PAYEE_ID], [SALETYPE_ID], [MECHANIC_ID], [KIT_ID], [SHOCK_ID], [VEHGROUP_ID], [GSTTRANS_ID], [FORMS_ID], [VHQUOTE_ID], [VHQUOTEL_ID], [IMPORT_ID], [ORDERNUM_ID], [FACTORY_ID], [ACSEARCH_ID], [HOLDENVIN_ID], [VEHSHEDH_ID], [VEHSHEDL_ID], [PRODDTL_ID], [CRYSTAL_ID], [VEHDATES_ID], [codes_id], [BRANCHH_ID], [BRANCHL_ID], [WRECKH_ID], [WRECKL_ID], [WRECKTRH_ID], [WRECKTRL_ID], [GLDISSEC_ID], [PROSPECT_ID], [PROSCALL_ID], [PAYNAME_ID], [PAYDEDUC_ID], [PAYSUPER_ID], [PAYENT_ID], [PAYWAGES_ID], [PAYSUPSE_ID], [PAYROLLH_ID], [PAYROLLL_ID], [PAYROLLI_ID], [WARRANTH_ID], [SUPPORT_ID], [SUPPEVNT_ID], [SUPSOLN_ID], [PAYWORK_ID], [PAYHOUR_ID], [PAYAUTHH_ID], [PAYAUTHL_ID], [PRODCAT_ID], [VML_ID] FROM [IDSYS]" & _
-                        " ORDER BY " & strOrderBy
+                        If(String.IsNullOrWhiteSpace(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             Using cmdToExecute As SqlCommand = _
                 New SqlCommand(strSql, scConnection)
@@ -149,10 +148,10 @@ Partial Friend NotInheritable Class clsDbIDSYS
             ' Column names cannot be sent as SQL parameters, so the sort text is spliced into
             ' the statement and must pass this check first. Here the check runs after the
             ' parameter names, so a bad parameter name is reported before a bad sort order.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+            If Not Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", RegexOptions.IgnoreCase) Then
                 Throw New ArgumentException("Invalid sort order: " & strOrderBy)
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSql &= " ORDER BY " & strOrderBy
 
             Using cmdToExecute As SqlCommand = _
                 New SqlCommand(strSql, scConnection)
@@ -286,10 +285,10 @@ Partial Friend NotInheritable Class clsDbIDSYS
             End If
             ' The sort text is spliced into the statement and cannot be parameterized, so it
             ' must pass this pattern check before it is appended.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+            If Not Regex.IsMatch(strOrderBy, "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", RegexOptions.IgnoreCase) Then
                 Throw New ArgumentException("Invalid sort order: " & strOrderBy)
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSql &= " ORDER BY " & strOrderBy
 
             Using cmdToExecute As SqlCommand = _
                 New SqlCommand(strSql, scConnection)

@@ -379,16 +379,15 @@ Partial Friend NotInheritable Class clsDbIDSYS
         Dim dt As clsDtIDSYS
 
         ' Full-table read sorted by caller-supplied ORDER BY text, which goes into the SQL as is
-        ' once it passes the check below. The check allows only letters, digits, underscores,
-        ' whitespace, commas, periods and square brackets. For example, "[PRODUCT_ID] DESC,
-        ' RECNUM" passes, while "RECNUM;" or "LEN(RECNUM)" fails. If turns Nothing into "",
-        ' because Regex.IsMatch rejects a Nothing input. An empty or Nothing sort passes the check
-        ' but leaves "ORDER BY" with nothing after it, which SQL Server rejects when the query
-        ' runs, and that error comes back wrapped in ApplicationException.
+        ' once it passes the check below. The check allows only column names separated by
+        ' commas, each optionally followed by ASC or DESC. For example, "[PRODUCT_ID] DESC,
+        ' RECNUM" passes, while "RECNUM;", "LEN(RECNUM)" or "RECNUM DELETE" fails. If turns
+        ' Nothing into "", because Regex.IsMatch rejects a Nothing input. An empty or Nothing
+        ' sort passes the check and adds no ORDER BY, so the rows come back unsorted.
         Try
 
             'only column names, brackets, commas, periods and sort keywords are allowed in the sort option
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s,\.\[\]]*$") Then Throw New ApplicationException("Invalid ORDER BY option: " & strOrderBy)
+            If Not Regex.IsMatch(If(strOrderBy, ""), "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid ORDER BY option: " & strOrderBy)
 
             'create sql
             Dim strSQL As String = _
@@ -407,7 +406,7 @@ Partial Friend NotInheritable Class clsDbIDSYS
                     "[PAYENT_ID], [PAYWAGES_ID], [PAYSUPSE_ID], [PAYROLLH_ID], [PAYROLLL_ID], [PAYROLLI_ID], [WARRANTH_ID], " & _
                     "[SUPPORT_ID], [SUPPEVNT_ID], [SUPSOLN_ID], [PAYWORK_ID], [PAYHOUR_ID], [PAYAUTHH_ID], [PAYAUTHL_ID], " & _
                     "[PRODCAT_ID], [VML_ID] " & _
-                    "FROM [IDSYS] ORDER BY " & strOrderBy
+                    "FROM [IDSYS]" & If(String.IsNullOrWhiteSpace(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             'establish database connection
             Using myConnection As New SqlConnection(g_strConnectionString)
@@ -592,7 +591,7 @@ Partial Friend NotInheritable Class clsDbIDSYS
         Dim dt As clsDtIDSYS
 
         ' Combines the filter and the sort. Parameters build the WHERE clause exactly as in
-        ' GetDataTable, and strOrderBy must pass the same character check as the sort-only
+        ' GetDataTable, and strOrderBy must pass the same check as the sort-only
         ' overload. An empty result is an empty table, not Nothing.
         Try
 
@@ -628,10 +627,10 @@ Partial Friend NotInheritable Class clsDbIDSYS
             ' first.
             If alstParameters.Count > 0 Then strSQL &= " WHERE " & Join(alstParameters.ToArray, " AND ")
             'only column names, brackets, commas, periods and sort keywords are allowed in the sort option
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s,\.\[\]]*$") Then Throw New ApplicationException("Invalid ORDER BY option: " & strOrderBy)
+            If Not Regex.IsMatch(If(strOrderBy, ""), "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid ORDER BY option: " & strOrderBy)
             ' The sort text is checked before this line and before the connection opens, so an
             ' invalid sort fails without a database round trip.
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
 
             'establish database connection
             Using myConnection As New SqlConnection(g_strConnectionString)

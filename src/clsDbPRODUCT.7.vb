@@ -15,14 +15,14 @@ Partial Friend NotInheritable Class clsDbPRODUCT
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtPRODUCT
 
         Try
-            If InStr(strOrderBy, ";") > 0 OrElse InStr(strOrderBy, "--") > 0 OrElse InStr(strOrderBy, "/*") > 0 Then Throw New ApplicationException("Invalid ORDER BY expression: " & strOrderBy)
+            If InStr(strOrderBy, ";") > 0 OrElse InStr(strOrderBy, "--") > 0 OrElse InStr(strOrderBy, "/*") > 0 OrElse Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid ORDER BY expression: " & strOrderBy)
 
             ' This column list is repeated in every method of this class, so a column change
             ' has to be made in each copy.
             Dim strSQL As String = "SELECT " & _
                         "[RECNUM], [COMPANY_ID], [BRANCH_ID], [ID], [PRODGRP_ID], [MATRIXL_ID], [ITEM_CODE], [BARCODE], [SUPPLIER_ID], [SUPERSEDING_ID], [DESC], [desc2], [DATE_CREATED], [TYPE], [ALTERNATE_COUNT], [UNITS], [PURCH_PACK_QTY], [SELL_PACK_QTY], [SELL_QTY], [DEPOSIT_CHARGE], [TRACK_SERIAL_NO], [WARRANTY_PERIOD], [SHOWROOM_STOCK], [CHARGE_HOURS], [MECHANIC_HOURS], [FIXED_PRICE], [KIT], [job_type], [COMMENTS], [RO_COMMENTS], [BUY_IN], [NO_UPDATE_QTY], [FRANCHISE_ID], [GST_FREE], [DUTY_PERCENT], [GRADE], [HOLDEN_JOB_CODE], [WEIGHT], [PRINT_NOTE], [PICTURE], [DISMANTLE], [SELL_CATEGORY], [RECONDITIONED], [NO_WEB], [WORD_SEARCH], [BRAND], [IRN], [WAREHOUSE_SUPPLIER], [LOYALTY_PTS_ACC], [LOYALTY_PTS_RED], [SERVICE_CLAIM], [DT_LASTUPDATED], [FreightByTruck], [ReplenishCode], [OnlineComments], [WebBookingSeq], [Length_mm], [SALETYPE_ID], [REPCOSKU], [ASHDOWNSKU], [SERVER_ERROR], [SYNC_TOKEN], [SYNC_NEW_REC] " & _
                         "FROM [PRODUCT] " & _
-                        "ORDER BY " & strOrderBy
+                        If(String.IsNullOrWhiteSpace(strOrderBy), "", "ORDER BY " & strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 Using sdaAdapter As New SqlDataAdapter(scCommand)
@@ -140,11 +140,11 @@ Partial Friend NotInheritable Class clsDbPRODUCT
             If aList.Count > 0 Then strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
 
             'Add the ORDER BY expression.
-            If InStr(strOrderBy, ";") > 0 OrElse InStr(strOrderBy, "--") > 0 OrElse InStr(strOrderBy, "/*") > 0 Then Throw New ApplicationException("Invalid ORDER BY expression: " & strOrderBy)
+            If InStr(strOrderBy, ";") > 0 OrElse InStr(strOrderBy, "--") > 0 OrElse InStr(strOrderBy, "/*") > 0 OrElse Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid ORDER BY expression: " & strOrderBy)
             ' ORDER BY has to follow the WHERE clause in the statement, so it is appended
             ' after the conditions are built. Nothing runs against the database before the
             ' check above, so a rejected expression sends no query.
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
 
             'Create the DataAdapter and Fill the DataTable.
             Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -262,10 +262,10 @@ Partial Friend NotInheritable Class clsDbPRODUCT
             If aList.Count > 0 Then strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
 
             'Add the ORDER BY expression.
-            If InStr(strOrderBy, ";") > 0 OrElse InStr(strOrderBy, "--") > 0 OrElse InStr(strOrderBy, "/*") > 0 Then Throw New ApplicationException("Invalid ORDER BY expression: " & strOrderBy)
+            If InStr(strOrderBy, ";") > 0 OrElse InStr(strOrderBy, "--") > 0 OrElse InStr(strOrderBy, "/*") > 0 OrElse Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid ORDER BY expression: " & strOrderBy)
             ' The ORDER BY goes after the WHERE clause. An empty strOrderBy produces invalid
             ' SQL, which comes back wrapped in the catch below.
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
 
             'Create the DataAdapter and Fill the DataTable.
             Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -336,12 +336,12 @@ Partial Friend NotInheritable Class clsDbPRODUCT
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDsPRODUCT
 
         Try
-            If InStr(strOrderBy, ";") > 0 OrElse InStr(strOrderBy, "--") > 0 OrElse InStr(strOrderBy, "/*") > 0 Then Throw New ApplicationException("Invalid ORDER BY expression: " & strOrderBy)
+            If InStr(strOrderBy, ";") > 0 OrElse InStr(strOrderBy, "--") > 0 OrElse InStr(strOrderBy, "/*") > 0 OrElse Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid ORDER BY expression: " & strOrderBy)
 
             Dim strSQL As String = "SELECT " & _
                         "[RECNUM], [COMPANY_ID], [BRANCH_ID], [ID], [PRODGRP_ID], [MATRIXL_ID], [ITEM_CODE], [BARCODE], [SUPPLIER_ID], [SUPERSEDING_ID], [DESC], [desc2], [DATE_CREATED], [TYPE], [ALTERNATE_COUNT], [UNITS], [PURCH_PACK_QTY], [SELL_PACK_QTY], [SELL_QTY], [DEPOSIT_CHARGE], [TRACK_SERIAL_NO], [WARRANTY_PERIOD], [SHOWROOM_STOCK], [CHARGE_HOURS], [MECHANIC_HOURS], [FIXED_PRICE], [KIT], [job_type], [COMMENTS], [RO_COMMENTS], [BUY_IN], [NO_UPDATE_QTY], [FRANCHISE_ID], [GST_FREE], [DUTY_PERCENT], [GRADE], [HOLDEN_JOB_CODE], [WEIGHT], [PRINT_NOTE], [PICTURE], [DISMANTLE], [SELL_CATEGORY], [RECONDITIONED], [NO_WEB], [WORD_SEARCH], [BRAND], [IRN], [WAREHOUSE_SUPPLIER], [LOYALTY_PTS_ACC], [LOYALTY_PTS_RED], [SERVICE_CLAIM], [DT_LASTUPDATED], [FreightByTruck], [ReplenishCode], [OnlineComments], [WebBookingSeq], [Length_mm], [SALETYPE_ID], [REPCOSKU], [ASHDOWNSKU], [SERVER_ERROR], [SYNC_TOKEN], [SYNC_NEW_REC] " & _
                         "FROM [PRODUCT] " & _
-                        "ORDER BY " & strOrderBy
+                        If(String.IsNullOrWhiteSpace(strOrderBy), "", "ORDER BY " & strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 Using sdaAdapter As New SqlDataAdapter(scCommand)
@@ -440,10 +440,10 @@ Partial Friend NotInheritable Class clsDbPRODUCT
             If aList.Count > 0 Then strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
 
             'Add the ORDER BY expression.
-            If InStr(strOrderBy, ";") > 0 OrElse InStr(strOrderBy, "--") > 0 OrElse InStr(strOrderBy, "/*") > 0 Then Throw New ApplicationException("Invalid ORDER BY expression: " & strOrderBy)
+            If InStr(strOrderBy, ";") > 0 OrElse InStr(strOrderBy, "--") > 0 OrElse InStr(strOrderBy, "/*") > 0 OrElse Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid ORDER BY expression: " & strOrderBy)
             ' The sort expression is appended after the WHERE conditions, as the statement
             ' order requires.
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
 
             'Create the DataAdapter and Fill the DataSet.
             Using scCommand As New SqlCommand(strSQL, scConnection)

@@ -90,11 +90,11 @@ Partial Friend NotInheritable Class clsDbSALESMAN
                 strSQL = strSQL & " WHERE " & Join(asWhere.ToArray(), " AND ")
             End If
             'Only allow column names, brackets, commas and sort keywords in the ORDER BY clause
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^ *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)* *$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             ' ORDER BY cannot take a parameter, so the text is appended as given once the check
-            ' passes. The check accepts word characters, brackets, whitespace, commas and dots,
-            ' e.g. "[NAME] DESC, [CODE]". An empty string fails, so a sort is required, and
-            ' Nothing makes IsMatch throw.
+            ' passes. The check accepts only column names separated by commas, each optionally
+            ' followed by ASC or DESC, e.g. "[NAME] DESC, [CODE]". An empty string fails, so a
+            ' sort is required, and Nothing makes IsMatch throw.
             strSQL = strSQL & " ORDER BY " & strOrderBy
 
             'Setup the command and dataadapter

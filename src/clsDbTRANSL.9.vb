@@ -1059,19 +1059,13 @@ Partial Friend NotInheritable Class clsDbTRANSL
             Dim strSql As String
 
             'Allow only column names, brackets, commas and sort directions
-            For Each chOrder As Char In If(strOrderBy, String.Empty)
-                ' Only letters, digits, underscore, brackets, dot, comma and space pass. The
-                ' expression so cannot contain quotes, semicolons, hyphens, slashes or
-                ' parentheses. Nothing or an empty string passes this check but leaves ORDER BY
-                ' with no expression, which the server rejects.
-                If Not (Char.IsLetterOrDigit(chOrder) OrElse "_[]., ".IndexOf(chOrder) >= 0) Then
-                    ' This is thrown inside the Try, so the caller receives it as the
-                    ' InnerException of the ApplicationException built below, not as an
-                    ' ArgumentException.
-                    Throw New ArgumentException( _
-                                "Invalid sort expression: " & strOrderBy)
-                End If
-            Next
+            ' Nothing or an empty string passes this check and leaves out ORDER BY. This is thrown
+            ' inside the Try, so the caller receives it as the InnerException of the
+            ' ApplicationException built below, not as an ArgumentException.
+            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, String.Empty), "^ *(\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?( *, *\[?\w+\]?(\.\[?\w+\]?)*( +(ASC|DESC))?)*)? *$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then
+                Throw New ArgumentException( _
+                            "Invalid sort expression: " & strOrderBy)
+            End If
 
             'Build default statement
             strSql = "SELECT " & _
@@ -1160,7 +1154,7 @@ Partial Friend NotInheritable Class clsDbTRANSL
                         "[Unit_Price_Orig], " & _
                         "[SYNC_TOKEN], " & _
                         "[SYNC_NEW_REC] " & _
-                    "FROM [TRANSL] ORDER BY " & strOrderBy
+                    "FROM [TRANSL]" & If(String.IsNullOrWhiteSpace(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             ' Fill opens the caller's connection if it is closed and closes it afterwards. An open
             ' connection is left open.
