@@ -34,6 +34,20 @@ Public Class DataAccessTests
     End Sub
 
     <Fact>
+    Public Sub FullRecordUpdate_ChangesOnlyItsOwnRow()
+        TestDatabase.EnsureStarted()
+        Dim strSQL As String = "SELECT [RECNUM], [COMPANY_ID], [BRANCH_ID], [YEAR], [PERIOD], [START_DATE], [END_DATE], [CLOSED], [U_CLOSED], [DAYS_FOR_PERIOD] FROM [GLCALNDR] ORDER BY [RECNUM]"
+        Dim dtBefore As DataTable = TestDatabase.Query(strSQL)
+        Dim dr As DataRow = dtBefore.Rows(0)
+        clsDbGLCALNDR.Update(dr("RECNUM"), dr("COMPANY_ID"), dr("BRANCH_ID"), dr("YEAR"), dr("PERIOD"), dr("START_DATE"), dr("END_DATE"), "Y", dr("U_CLOSED"), dr("DAYS_FOR_PERIOD"))
+        Dim dtAfter As DataTable = TestDatabase.Query(strSQL)
+        Assert.Equal("Y", dtAfter.Rows(0)("CLOSED"))
+        For i As Integer = 1 To dtBefore.Rows.Count - 1
+            Assert.Equal(dtBefore.Rows(i).ItemArray, dtAfter.Rows(i).ItemArray)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub RolledBackTransaction_LeavesNothing()
         TestDatabase.EnsureStarted()
         Dim strSQL As String = "SELECT [QTY_RESERVED] FROM [PRODDTL] WHERE [PRODUCT_ID] = @PRODUCT_ID AND [BRANCH_ID] = @BRANCH_ID"

@@ -141,10 +141,14 @@ Public Class DownloadTests
 
     <Fact>
     Public Sub QuoteFileWithoutGuid_ShowsTheErrorAndStaysOnTheDevice()
-        Dim lstMessages = Download("not-a-guid,1,100,SHOP,1,WO-4,A,SUP,05/03/2026 9:05:00 AM,1", Nothing)
+        Dim lstMessages = Download("not-a-guid,1,100,SHOP,1,WO-4,A,SUP,05/03/2026 9:05:00 AM,1",
+            Guid.NewGuid.ToString & "," & Guid.NewGuid.ToString & ",S1,1000,RIV-004,RIVET 4MM,1,05/03/2026 9:05:00 AM")
         Assert.StartsWith("Error in importing quotes: ", Assert.Single(lstMessages))
+        ' The quote details wait on the device with their quotes.
         Assert.Single(Directory.GetFiles(QuotesDir))
+        Assert.Single(Directory.GetFiles(DetailsDir))
         File.Delete(Directory.GetFiles(QuotesDir)(0))
+        File.Delete(Directory.GetFiles(DetailsDir)(0))
     End Sub
 
 End Class

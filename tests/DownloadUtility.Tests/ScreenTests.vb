@@ -92,10 +92,16 @@ Public Class ScreenTests
                              Search(frm, "PO-J6")
                              Clicks.ClickItem(frm.UltraExplorerBar1, "Export Invoices To Excel")
                              Assert.Equal("Please choose a record!", Assert.Single(dlg.Messages))
-                             Clicks.ClickRow(frm.gridView, 0)
+                             ' A single invoice is no PO group: nothing to export.
+                             frm.btnExpandAll.PerformClick()
+                             Clicks.ClickRow(frm.gridView, 1)
                              dlg.FileName = strFile
                              Clicks.ClickItem(frm.UltraExplorerBar1, "Export Invoices To Excel")
-                             Assert.Equal("Exported Successfully!", dlg.Messages(1))
+                             Assert.Equal("Please choose a record!", dlg.Messages(1))
+                             Assert.False(File.Exists(strFile))
+                             Clicks.ClickRow(frm.gridView, 0)
+                             Clicks.ClickItem(frm.UltraExplorerBar1, "Export Invoices To Excel")
+                             Assert.Equal("Exported Successfully!", dlg.Messages(2))
                          End Using
                      End Sub)
         Using zip As ZipArchive = ZipFile.OpenRead(strFile)
@@ -162,6 +168,7 @@ Public Class ScreenTests
     <Fact>
     Public Sub Settings_SavesBranchAndAccountOnlyWhenBothAreChosen()
         TestDatabase.EnsureStarted()
+        g_intBranchID = 1
         UiThread.Run(Sub()
                          Using dlg As New Dialogs, frm As New frmSettings
                              frm.Show()
@@ -173,6 +180,7 @@ Public Class ScreenTests
                              frm.cboGarneTec.SelectedIndex = 0
                              Clicks.ClickItem(frm.UltraExplorerBar1, "Save")
                              Assert.Equal("Please select GarneTec Account", dlg.Messages(1))
+                             Assert.Equal(1, g_intBranchID)
                              frm.cboGarneTec.SelectedValue = 100
                              Clicks.ClickItem(frm.UltraExplorerBar1, "Save")
                              Assert.Equal("Saved Successfully!", dlg.Messages(2))
