@@ -39,7 +39,7 @@ Module mdlStartUp
     ''' <summary>
     ''' Must run before the database is contacted, because the connection string is copied here.
     ''' </summary>
-    Private Sub ConfigurationSetttings()
+    Private Sub ConfigurationSettings()
         g_strConnectionString = g_AppSettings.SQLConnectionString
         g_strDeviceIndicateSyncDir = g_AppSettings.IndicateSyncDir
         g_strDeviceMasterListDir = g_AppSettings.MasterListDir
@@ -611,7 +611,7 @@ Module mdlStartUp
 
             KillProcess()
 
-            ConfigurationSetttings()
+            ConfigurationSettings()
 
             ' The loop repeats only when the connection dialog returns Yes. Any other answer
             ' leaves Main and ends the application.

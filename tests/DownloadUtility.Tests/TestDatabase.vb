@@ -56,7 +56,7 @@ Friend Module TestDatabase
         ' As Main does: the settings give the connection string and the device folders.
         g_AppSettings.SQLConnectionString = ConnectionString(Port)
         ' On the UI thread: mdlStartUp's first use makes its tray icon, which belongs to that thread.
-        UiThread.Run(Sub() GetType(mdlStartUp).GetMethod("ConfigurationSetttings", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing))
+        UiThread.Run(Sub() GetType(mdlStartUp).GetMethod("ConfigurationSettings", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing))
         Valtatia.VeltaRio.MySQLDatabase.DoUpgradeDatabase(g_strConnectionString, MySQLDatabase.modDbUpgrade.g_udUpgrades)
     End Sub
 
