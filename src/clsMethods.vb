@@ -19,7 +19,7 @@ Public Class clsMethods
         Dim intColCount As Integer = dtTable.Columns.Count
         Dim dr As DataRow
         For i As Integer = 0 To intColCount - 1
-            strCSV.Append("""" & dtTable.Columns(i).ColumnName.ToString.Replace("""", """""") & """")
+            strCSV.Append("""" & dtTable.Columns(i).ColumnName.Replace("""", """""") & """")
             If i = intColCount - 1 Then
                 strCSV.Append(" ")
             Else
@@ -45,27 +45,26 @@ Public Class clsMethods
     Public Shared Function ReadCSVFileToDataTable(ByVal strSrcFilePath As String, ByVal strDelimited As String, ByVal blnHasHeaderRow As Boolean) As DataTable
         Dim strSQLString As String
         Dim dt As DataTable = New DataTable("CSVData")
-        Dim dStrHasHeaderRow As String = "No"
+        Dim strHasHeaderRow As String = "No"
         If blnHasHeaderRow = True Then
-            dStrHasHeaderRow = "Yes"
+            strHasHeaderRow = "Yes"
         End If
         Try
-            Dim strExtenstion As String = Path.GetExtension(strSrcFilePath).ToString().ToLower()
+            Dim strExtension As String = Path.GetExtension(strSrcFilePath).ToLower()
             ' Any other extension returns an empty table with no columns.
-            If strExtenstion.Trim().ToLower() = ".csv" Then
-                Dim strServerPath As String = ""
+            If strExtension.Trim().ToLower() = ".csv" Then
                 ' Jet's text driver treats the folder as the database and the file as a table. Jet
                 ' 4.0 loads only in a 32-bit process.
-                strServerPath = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.GetDirectoryName(strSrcFilePath) & ";Extended Properties=""text;HDR=" & dStrHasHeaderRow & ";FMT=Delimited(,)"""
+                Dim strConnectionString As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.GetDirectoryName(strSrcFilePath) & ";Extended Properties=""text;HDR=" & strHasHeaderRow & ";FMT=Delimited(,)"""
                 strSQLString = "SELECT * FROM  [" & Path.GetFileName(strSrcFilePath & "]")
 
-                Using objAdapter As New OleDbDataAdapter(strSQLString, strServerPath)
+                Using objAdapter As New OleDbDataAdapter(strSQLString, strConnectionString)
                     objAdapter.Fill(dt)
                     objAdapter.Dispose()
                 End Using
             End If
-        Catch qltException As Exception
-            Throw qltException
+        Catch ex As Exception
+            Throw ex
         End Try
         Return dt
     End Function
@@ -79,7 +78,7 @@ Public Class clsMethods
             If Directory.Exists(strDir) = False Then
                 Directory.CreateDirectory(strDir)
             End If
-        Catch qltException As Exception
+        Catch ex As Exception
 
         End Try
     End Sub
@@ -168,7 +167,7 @@ Public Class clsMethods
         strPassword = ""
 
         Dim outServer, outDatabase, outUsername, outPassword As String()
-        Dim objServerPoperties As New ServerProperties
+        Dim objServerProperties As New ServerProperties
 
         Try
             Dim arrInput() As String
@@ -193,15 +192,15 @@ Public Class clsMethods
             ' An unmatched key splits to one element, so index 1 throws and the remaining
             ' properties stay empty. Only the text between the first and second "=" is kept,
             ' spaces included.
-            objServerPoperties.ServerName = outServer(1)
-            objServerPoperties.DatabaseName = outDatabase(1)
-            objServerPoperties.Username = outUsername(1)
-            objServerPoperties.Password = outPassword(1)
+            objServerProperties.ServerName = outServer(1)
+            objServerProperties.DatabaseName = outDatabase(1)
+            objServerProperties.Username = outUsername(1)
+            objServerProperties.Password = outPassword(1)
 
         Catch ex As Exception
             MessageBox.Show("clsGeneralMethods - ExtractServerConnectionString - " & ex.Message)
         End Try
-        Return objServerPoperties
+        Return objServerProperties
     End Function
 
 End Class
