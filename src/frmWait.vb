@@ -1,16 +1,16 @@
 Public Class frmWait
-    Private strPath As String
+    Private strMessage As String
 
     Private WithEvents tmr As New Timer
     Private blnMessage As Boolean
 
    
     ''' <summary>
-    ''' When blnMsg is True, strFilePath is shown as the message text.
+    ''' When blnMsg is True, strMessageText is shown as the message text.
     ''' </summary>
-    Public Sub New(ByVal strFilePath As String, ByVal blnMsg As Boolean)
+    Public Sub New(ByVal strMessageText As String, ByVal blnMsg As Boolean)
         InitializeComponent()
-        strPath = strFilePath
+        strMessage = strMessageText
         blnMessage = blnMsg
     End Sub
 
@@ -21,7 +21,7 @@ Public Class frmWait
         If blnMessage Then
             lblAction.Visible = False
             ProgressBar1.Visible = False
-            lblMessage.Text = strPath
+            lblMessage.Text = strMessage
 
         Else
             lblAction.Visible = True
