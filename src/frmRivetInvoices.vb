@@ -59,7 +59,7 @@ Public Class frmRivetInvoices
     ''' the columns without rows, so ImportRow keeps every column.
     ''' </summary>
     Private Function CreateDataTableFromSelectedRows() As DataTable
-        Dim dtNew As DataTable = New DataTable
+        Dim dtNew As DataTable
         Dim dt As DataTable = CType(gridView.DataSource, DataTable)
         dtNew = dt.Clone
         Dim rowEnum As RowEnumerator = gridView.Selected.Rows.GetEnumerator()
@@ -78,9 +78,8 @@ Public Class frmRivetInvoices
         Return dtNew
     End Function
     Private Sub ExportToExcel(ByVal dg As UltraGrid, ByVal strFileName As String)
-        Dim strExportFileName As String = strFileName
         Try
-            UltraGridExcelExporter1.Export(dg, strExportFileName, Infragistics.Documents.Excel.WorkbookFormat.Excel2007MacroEnabled)
+            UltraGridExcelExporter1.Export(dg, strFileName, Infragistics.Documents.Excel.WorkbookFormat.Excel2007MacroEnabled)
             MessageBox.Show("Exported Successfully!", "Information")
         Catch ex As System.IO.IOException
             If ex.Message.Contains("it is being used by another process.") Then
@@ -104,9 +103,8 @@ Public Class frmRivetInvoices
     ''' writes just "HDR".
     ''' </summary>
     Private Sub ExportToTextFile(ByVal dt As DataTable, ByVal strFileName As String)
-        Dim strExportFileName As String = strFileName
         Try
-            Dim delimeter As String = "|"
+            Dim delimiter As String = "|"
             Dim header As String = "HDR"
             Dim detail As String = ""
             Dim record As String
@@ -131,35 +129,35 @@ Public Class frmRivetInvoices
                 ' Freight is 10% of the unit cost, rounded to 2 places. For example, 12.34 gives
                 ' 1.234, which becomes 1.23.
                 Dim curFreightCharges As Decimal = CDec(Math.Round(Convert.ToDouble(curUnitPrice) * 0.1, 2))  '10% of Unit cost as Freight Charges not found
-                Dim intTax As String = ""
+                Dim strTax As String = ""
                 Dim strService As String = CStr(row.Item("ServiceCode"))
 
                 ' Each DTL starts with a newline, so the header stays on the first line and the
                 ' file has no trailing newline.
                 detail = detail & vbNewLine & "DTL"
                 If i = 0 Then
-                    header = header & delimeter & strWorkOrderNo
-                    header = header & delimeter & strAssetNo
-                    header = header & delimeter & strLocationCode
-                    header = header & delimeter & dtmDateEntered.ToString("dd/MM/yyyy")
-                    header = header & delimeter & strInvoiceNo
-                    header = header & delimeter & strPONumber
+                    header = header & delimiter & strWorkOrderNo
+                    header = header & delimiter & strAssetNo
+                    header = header & delimiter & strLocationCode
+                    header = header & delimiter & dtmDateEntered.ToString("dd/MM/yyyy")
+                    header = header & delimiter & strInvoiceNo
+                    header = header & delimiter & strPONumber
                 End If
-                detail = detail & delimeter & strItemCode
-                detail = detail & delimeter & strItemDescription
-                detail = detail & delimeter & strQuantity
-                detail = detail & delimeter & strUOM
+                detail = detail & delimiter & strItemCode
+                detail = detail & delimiter & strItemDescription
+                detail = detail & delimiter & strQuantity
+                detail = detail & delimiter & strUOM
                 ' ToString uses the current culture, so the decimal separator follows the
                 ' machine's settings.
-                detail = detail & delimeter & curUnitPrice.ToString
-                detail = detail & delimeter & curFreightCharges.ToString
-                detail = detail & delimeter & intTax.ToString
-                detail = detail & delimeter & strService
+                detail = detail & delimiter & curUnitPrice.ToString
+                detail = detail & delimiter & curFreightCharges.ToString
+                detail = detail & delimiter & strTax
+                detail = detail & delimiter & strService
 
             Next
 
             record = header & detail
-            clsMethods.WriteToFile(record, strExportFileName, False)
+            clsMethods.WriteToFile(record, strFileName, False)
 
             MessageBox.Show("Exported Successfully!", "Information")
 
@@ -175,7 +173,6 @@ Public Class frmRivetInvoices
 
     'Filter Button
     Private Sub btnSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearch.Click
-        Dim strBin As String = txtPONumber.Text
         LoadFinalisedInvoices()
     End Sub
 
@@ -225,16 +222,16 @@ Public Class frmRivetInvoices
                         If gridView.Selected.Rows.Count > 1 Then
                             MessageBox.Show("Please choose a record!", "Information")
                         Else
-                            Dim guidPO As Guid = Guid.Empty
+                            Dim guidQuoteRecordID As Guid = Guid.Empty
                             ' Either way the id comes from the first invoice under the active
                             ' row's PO group. Any invoice in a group therefore exports the same PO
                             ' as its group row. RecordID must hold a Guid or the cast throws.
                             If gridView.ActiveRow.IsGroupByRow Then
-                                guidPO = CType(CType(gridView.ActiveRow, UltraGridGroupByRow).ChildBands(0).Rows(0).Cells("RecordID").Value, Guid)
+                                guidQuoteRecordID = CType(CType(gridView.ActiveRow, UltraGridGroupByRow).ChildBands(0).Rows(0).Cells("RecordID").Value, Guid)
                             Else
-                                guidPO = CType(CType(gridView.ActiveRow.ParentRow, UltraGridGroupByRow).ChildBands(0).Rows(0).Cells("RecordID").Value, Guid)
+                                guidQuoteRecordID = CType(CType(gridView.ActiveRow.ParentRow, UltraGridGroupByRow).ChildBands(0).Rows(0).Cells("RecordID").Value, Guid)
                             End If
-                            Dim dt As DataTable = clsDbEXI_Quotes.GetQuotesForTxtExport(guidPO)
+                            Dim dt As DataTable = clsDbEXI_Quotes.GetQuotesForTxtExport(guidQuoteRecordID)
                             SaveFileDialog1.Filter = "Text File (*.txt)|*.txt"
                             SaveFileDialog1.FilterIndex = 1
                             SaveFileDialog1.RestoreDirectory = True
