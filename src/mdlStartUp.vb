@@ -137,18 +137,18 @@ Module mdlStartUp
                     ' & "" turns a DBNull AssetNo into an empty string. The other columns read
                     ' here must not be null, or the cast throws.
                     Dim p_strTransDesc As String = p_drQuote("AssetNo") & ""
-                    Dim p_int_AR_Type As Integer = 1
-                    Dim p_int_TransType As Integer = 4
-                    Dim p_strLineCount As Integer = 0
-                    Dim p_strTaxApplyCode As String = "I"
-                    Dim p_intTaxGroup As Integer = 1
-                    Dim p_int_SupplierLocation As Integer = 1
+                    Dim p_intCompanyID As Integer = 1
+                    Dim p_intMessagesID As Integer = 4
+                    Dim p_intLineCount As Integer = 0
+                    Dim p_strInvoiceType As String = "I"
+                    Dim p_intInvoiceStatus As Integer = 1
+                    Dim p_intHoursStatus As Integer = 1
                     Dim p_datDateTrans As DateTime = p_drQuote("DateEntered")
                     Dim p_datDateEntered As DateTime = p_datDateTrans
                     Dim p_intGLYear As Integer = 0
                     Dim p_intGLPeriod As Integer = 0
-                    Dim p_strPONumber As String = ""
-                    Dim p_strCurrency As String = ""
+                    Dim p_strDesc As String = ""
+                    Dim p_strDesc2 As String = ""
                     Dim p_strSavedInvoiceNo As String = ""
                     Dim p_decTotalAmount As Decimal = 0
                     Dim p_decBalance As Decimal = 0
@@ -156,20 +156,20 @@ Module mdlStartUp
                     Dim p_decSubTotal As Decimal = 0
                     Dim p_decSalesTax As Decimal = 0
                     Dim p_decRounding As Decimal = 0
-                    Dim p_strIDMark As String = "AC"
-                    Dim p_strJournalID As String = "PI"
-                    Dim p_strIsCompleted As String = "Y"
-                    Dim p_strCreditNoteNum As String = ""
-                    Dim p_strReceiptNo As String = ""
-                    Dim p_strReversal As String = ""
-                    Dim p_strQuoteID As String = ""
-                    Dim p_strSEQ_ID As String = ""
-                    Dim p_strCM_ID As String = ""
-                    Dim p_strMECHANIC_ID As String = ""
-                    Dim p_strEnteredBy_ID As String = ""
-                    Dim p_intDepartment As Integer = 0
-                    Dim p_strPaymentType As String = "1"
-                    Dim p_strNoLines As Integer = 0
+                    Dim p_strSource As String = "AC"
+                    Dim p_strType As String = "PI"
+                    Dim p_strOutstanding As String = "Y"
+                    Dim p_strOrderNumber As String = ""
+                    Dim p_strDespatchBy As String = ""
+                    Dim p_strDelName As String = ""
+                    Dim p_strDelAddress1 As String = ""
+                    Dim p_strDelAddress2 As String = ""
+                    Dim p_strDelSuburb As String = ""
+                    Dim p_strDelState As String = ""
+                    Dim p_strDelPostcode As String = ""
+                    Dim p_intCreditPeriod As Integer = 0
+                    Dim p_strJobStatus As String = "1"
+                    Dim p_intHeaderPosition As Integer = 0
                     Dim p_datDateCreated As Date = p_datDateTrans
 
                     Dim p_intTransHID As Integer = p_drQuote("TransHID")
@@ -224,25 +224,25 @@ Module mdlStartUp
                         Dim p_intProductDetailID As Integer = 0
                         Dim p_strProductDescription As String = p_drQuoteDetail("Description")
                         Dim p_decProductQuantity As Decimal = p_drQuoteDetail("Quantity")
-                        Dim p_strTaxApply As String = "Y"
-                        Dim p_decTaxPercent As Integer = 1
+                        Dim p_strUsePackQty As String = "Y"
+                        Dim p_intPackQty As Integer = 1
                         Dim p_decProductTotalPrice As Decimal = 0
                         Dim p_decUnitPrice As Decimal = 0
                         Dim p_decProductSubTotal As Decimal = 0
                         Dim p_decProductUnitCost As Decimal = 0
                         Dim p_decProductSalesTax As Decimal = 0
-                        Dim p_decProductRounding As Decimal = 0
+                        Dim p_decTaxClaimable As Decimal = 0
                         Dim p_strExtraDesc As String = "{\rtf1\ansi\deff0{\fonttbl{\f0\fswiss\fprq2\fcharset0 Arial;}}" & vbNewLine
                         p_strExtraDesc += "{\colortbl ;\red0\green0\blue0;}" & vbNewLine
                         ' Every line of the quote carries the same asset text in its RTF
                         ' description.
                         p_strExtraDesc += "\viewkind4\uc1\pard\cf1\lang3081\f0\fs20 " & p_strTransDesc & "\par" & vbNewLine
                         p_strExtraDesc += "}" & vbNewLine
-                        Dim p_strPrintCodes As String = "5"
+                        Dim p_strCostType As String = "5"
                         Dim p_strTaxCode As String = "G"
                         Dim p_decStockFile_RRP As Decimal = 0
                         Dim p_intPosition As Integer = p_intNoLines
-                        Dim p_decFromInventory As Decimal = 0
+                        Dim p_decSavedQuantity As Decimal = 0
 
                         Dim p_intTransLID As Integer = p_drQuoteDetail("TransLID")
                         ' -1 here also means the line has no saved invoice line yet. For an
@@ -254,7 +254,7 @@ Module mdlStartUp
                                 {New SqlClient.SqlParameter("@ID", p_intTransLID) _
                                 })
                             If p_dtSavedInvoiceDetails.Rows.Count > 0 Then
-                                p_decFromInventory = p_dtSavedInvoiceDetails.Rows(0).Item("QTY")
+                                p_decSavedQuantity = p_dtSavedInvoiceDetails.Rows(0).Item("QTY")
                             End If
                         Else
                             Do While True
@@ -279,7 +279,7 @@ Module mdlStartUp
                         If p_dtProductDetail.Rows.Count > 0 Then
                             Dim p_drProductDetail As DataRow = p_dtProductDetail.Rows(0)
 
-                            Dim p_intProductOrder As Integer = p_drProductDetail("RECNUM")
+                            Dim p_intProductDetailRecNum As Integer = p_drProductDetail("RECNUM")
                             Dim p_decProductQuantityReserved As Decimal = p_drProductDetail("QTY_RESERVED")
                             p_intProductDetailID = p_drProductDetail("ID")
                             p_decStockFile_RRP = p_drProductDetail("RETAIL_PRICE")
@@ -314,8 +314,8 @@ Module mdlStartUp
                             ' new line that amount is 0. Example: 10 reserved, line saved with 3,
                             ' device now sends 5, so 10 + (5 - 3) = 12. A lower quantity shrinks
                             ' the reservation.
-                            Dim p_decStockFile_QTYRESERVED As Decimal = p_decProductQuantityReserved + (p_decProductQuantity - p_decFromInventory)
-                            clsDbPRODDTL.UpdateProductDetail(p_cnSql, p_tnSql, p_intProductOrder _
+                            Dim p_decStockFile_QTYRESERVED As Decimal = p_decProductQuantityReserved + (p_decProductQuantity - p_decSavedQuantity)
+                            clsDbPRODDTL.UpdateProductDetail(p_cnSql, p_tnSql, p_intProductDetailRecNum _
                                 , New SqlClient.SqlParameter("@QTY_RESERVED", p_decStockFile_QTYRESERVED) _
                                 )
                             p_drProductDetail = Nothing
@@ -335,18 +335,18 @@ Module mdlStartUp
                             clsDbTRANSL.UpdateSavedInvoiceDetails(p_intTransLID, p_listSqlParameters.ToArray)
                         Else
                             clsDbTRANSL.InsertSavedInvoiceDetails(p_cnSql, p_tnSql _
-                                , p_int_AR_Type, p_intBranchID, p_intTransLID, p_intTransHID, p_intProductDetailID _
+                                , p_intCompanyID, p_intBranchID, p_intTransLID, p_intTransHID, p_intProductDetailID _
                                 , p_intAccountID _
                                 , p_datDateTrans, p_datDateEntered _
                                 , p_intGLYear, p_intGLPeriod _
                                 , p_strProductDescription, p_decProductQuantity, p_decProductQuantity _
-                                , p_strTaxApply _
-                                , p_decTaxPercent, p_decProductTotalPrice _
+                                , p_strUsePackQty _
+                                , p_intPackQty, p_decProductTotalPrice _
                                 , p_decUnitPrice, p_decProductSubTotal _
                                 , p_decProductUnitCost, p_decProductSalesTax _
-                                , p_decProductRounding, p_strIDMark _
-                                , p_strJournalID, p_strExtraDesc _
-                                , p_strPrintCodes, p_decStockFile_RRP, p_strTaxCode _
+                                , p_decTaxClaimable, p_strSource _
+                                , p_strType, p_strExtraDesc _
+                                , p_strCostType, p_decStockFile_RRP, p_strTaxCode _
                                 , p_intPosition, Nothing, Nothing)
                             ' Writing the new TRANSL ID back to the quote line sends the next sync
                             ' of this line down the update path instead of inserting a second
@@ -357,9 +357,9 @@ Module mdlStartUp
                         End If
 
                     Next
-                    p_strNoLines = p_intNoLines
+                    p_intHeaderPosition = p_intNoLines
                     ' Both counts include lines that had no product detail row.
-                    p_strLineCount = p_intNoLines
+                    p_intLineCount = p_intNoLines
 
                     Dim p_decRoundedTotal As Decimal = clsMethods.DecimalRoundUpMoney(p_decTotalAmount)
                     p_decBalance = p_decRoundedTotal
@@ -370,7 +370,7 @@ Module mdlStartUp
 
                     If p_blnIsUpdate Then
                         Dim p_listSqlParameters As New List(Of SqlClient.SqlParameter)
-                        p_listSqlParameters.Add(New SqlClient.SqlParameter("@LINE_COUNT", p_strLineCount))
+                        p_listSqlParameters.Add(New SqlClient.SqlParameter("@LINE_COUNT", p_intLineCount))
                         p_listSqlParameters.Add(New SqlClient.SqlParameter("@AMOUNT", p_decRoundedTotal))
                         p_listSqlParameters.Add(New SqlClient.SqlParameter("@BALANCE", p_decBalance))
                         p_listSqlParameters.Add(New SqlClient.SqlParameter("@COST", p_decTotalCost))
@@ -381,17 +381,17 @@ Module mdlStartUp
                     Else
                         clsDbTRANSH.InsertSavedInvoice(p_cnSql, p_tnSql _
                             , p_intTransHID, p_intAccountID, p_intSalesmanID _
-                            , p_int_AR_Type, p_intBranchID, p_int_TransType, p_strTransNum, p_strSavedInvoiceNo _
-                            , p_strLineCount, p_strTaxApplyCode, p_intTaxGroup _
-                            , p_int_SupplierLocation, p_datDateTrans, p_datDateEntered _
-                            , p_intGLYear, p_intGLPeriod, p_strPONumber _
-                            , p_strCurrency, p_decRoundedTotal, p_decBalance, p_decTotalCost _
+                            , p_intCompanyID, p_intBranchID, p_intMessagesID, p_strTransNum, p_strSavedInvoiceNo _
+                            , p_intLineCount, p_strInvoiceType, p_intInvoiceStatus _
+                            , p_intHoursStatus, p_datDateTrans, p_datDateEntered _
+                            , p_intGLYear, p_intGLPeriod, p_strDesc _
+                            , p_strDesc2, p_decRoundedTotal, p_decBalance, p_decTotalCost _
                             , p_decSubTotal, p_decSalesTax, p_decRounding _
-                            , p_strIDMark, p_strJournalID, p_strIsCompleted _
-                            , p_strCreditNoteNum, p_strReceiptNo, p_strReversal _
-                            , p_strQuoteID, p_strSEQ_ID, p_strCM_ID, p_strMECHANIC_ID _
-                            , p_strEnteredBy_ID, p_intDepartment, p_strPaymentType _
-                            , p_strNoLines, p_datDateCreated, Nothing, Nothing)
+                            , p_strSource, p_strType, p_strOutstanding _
+                            , p_strOrderNumber, p_strDespatchBy, p_strDelName _
+                            , p_strDelAddress1, p_strDelAddress2, p_strDelSuburb, p_strDelState _
+                            , p_strDelPostcode, p_intCreditPeriod, p_strJobStatus _
+                            , p_intHeaderPosition, p_datDateCreated, Nothing, Nothing)
                     End If
 
                     ' Storing the header ID and Synced = True drops the quote from the @Synced =
