@@ -166,7 +166,7 @@ Partial Class frmSettings
         Me.UltraExplorerBar1.Location = New System.Drawing.Point(0, 0)
         Me.UltraExplorerBar1.Name = "UltraExplorerBar1"
         Me.UltraExplorerBar1.Size = New System.Drawing.Size(192, 568)
-        Me.UltraExplorerBar1.Style = CType(1, Infragistics.Win.UltraWinExplorerBar.UltraExplorerBarStyle)
+        Me.UltraExplorerBar1.Style = Infragistics.Win.UltraWinExplorerBar.UltraExplorerBarStyle.Listbar
         Me.UltraExplorerBar1.TabIndex = 0
         '
         'tmrSync
