@@ -58,16 +58,16 @@ Public Class frmSyncToDevice
             End If
 
             If chkBranch.Checked Then
-                Dim dsBranches As DataTable = clsDbBRANCH.GetBranchesLookupList
-                SyncDataToDevice("Syncing Branch List", dsBranches, "tbBranches", blnSilent)
+                Dim dtBranches As DataTable = clsDbBRANCH.GetBranchesLookupList
+                SyncDataToDevice("Syncing Branch List", dtBranches, "tbBranches", blnSilent)
             End If
 
 
             If chkAccount.Checked Then
                 ' Accounts, salesmen and products are filtered by g_intBranchID. The branch list
                 ' is sent whole.
-                Dim dsAccounts As DataTable = clsDbACCOUNT.GetAccountLookupList(g_intBranchID)
-                SyncDataToDevice("Syncing Account List", dsAccounts, "tbAccounts", blnSilent)
+                Dim dtAccounts As DataTable = clsDbACCOUNT.GetAccountLookupList(g_intBranchID)
+                SyncDataToDevice("Syncing Account List", dtAccounts, "tbAccounts", blnSilent)
             End If
 
             If chkSalesMan.Checked Then

@@ -432,7 +432,6 @@ Module mdlStartUp
                         Dim p_strDownloadedFileName As String = strTempPath & "\" & fileInfo.FileName
                         Dim p_strExportedFileName As String = g_strExportQuotesDir & "\" & fileInfo.FileName
 
-                        Dim intExported As Integer = 0
 
                         x_rapi.CopyFileFromDevice(p_strDownloadedFileName, p_strExportedFileName, True)
 
@@ -528,7 +527,6 @@ Module mdlStartUp
                         Dim p_strDownloadedFileName As String = strTempPath & "\" & fileInfo.FileName
                         Dim p_strExportedFileName As String = g_strExportQuoteDetailsDir & "\" & fileInfo.FileName
 
-                        Dim intExported As Integer = 0
 
                         x_rapi.CopyFileFromDevice(p_strDownloadedFileName, p_strExportedFileName, True)
 
