@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports System.Data.SqlClient
 
 ''' <summary>
-''' J2 and J3: a device with quote files is plugged in, the program downloads them and makes the
+''' A device with quote files is plugged in, the program downloads them and makes the
 ''' saved invoices; unplugging it is recorded for the sync screen.
 ''' </summary>
 Public Class DownloadTests

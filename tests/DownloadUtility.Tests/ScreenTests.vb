@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 Imports System.Data.SqlClient
 
 ''' <summary>
-''' J4 to J9: the utility window and its screens, through the forms' own code.
+''' The utility window and its screens, through the forms' own code.
 ''' </summary>
 Public Class ScreenTests
 

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 
 ''' <summary>
-''' J1, J10, J11: the start, the database upgrade, the tray and its Exit, the connection dialog.
+''' The start, the database upgrade, the tray and its Exit, the connection dialog.
 ''' </summary>
 Public Class StartUpTests
 
