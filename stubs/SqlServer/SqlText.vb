@@ -170,7 +170,9 @@ Friend Module SqlText
         For i = t.Count - 1 To 0 Step -1
             If Not t(i).Equals("WITH", StringComparison.OrdinalIgnoreCase) Then Continue For
             Dim open = NextSig(t, i)
-            If open < t.Count AndAlso t(open) = "(" AndAlso NextSig(t, open) < t.Count AndAlso TableHints.Contains(t(NextSig(t, open))) Then
+            If open >= t.Count OrElse t(open) <> "(" Then Continue For
+            Dim hint = NextSig(t, open)
+            If hint < t.Count AndAlso TableHints.Contains(t(hint)) Then
                 t.RemoveRange(i, t.IndexOf(")", open) - i + 1)
             End If
         Next
