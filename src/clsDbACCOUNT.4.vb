@@ -343,13 +343,14 @@ Partial Friend NotInheritable Class clsDbACCOUNT
                     ' The column name is the parameter name with its leading "@" removed. The same
                     ' parameter name is then reused as the placeholder, so the SQL text and the
                     ' bound parameters cannot drift apart.
-                    sParamPairs.Add("[" & sp.ParameterName.TrimStart("@"c) & "] = " & sp.ParameterName)
+                    If sp.ParameterName <> "@RECNUM" Then sParamPairs.Add("[" & sp.ParameterName.TrimStart("@"c) & "] = " & sp.ParameterName)
                 End If
             Next
 
-            ' String.Join joins the pairs with ", ". For two parameters this gives: UPDATE
-            ' [ACCOUNT] SET [INACTIVE] = @INACTIVE, [DT_LASTUPDATED] = @DT_LASTUPDATED
-            Dim strSql As String = "UPDATE [ACCOUNT] SET " & String.Join(", ", sParamPairs.ToArray) & ""
+            ' String.Join joins the pairs with ", ", and @RECNUM picks the row. For @INACTIVE,
+            ' @DT_LASTUPDATED and @RECNUM this gives: UPDATE [ACCOUNT] SET [INACTIVE] = @INACTIVE,
+            ' [DT_LASTUPDATED] = @DT_LASTUPDATED WHERE [RECNUM] = @RECNUM
+            Dim strSql As String = "UPDATE [ACCOUNT] SET " & String.Join(", ", sParamPairs.ToArray) & " WHERE [RECNUM] = @RECNUM"
 
             Using SQLConn As New SqlConnection(g_strConnectionString)
 

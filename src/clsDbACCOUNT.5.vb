@@ -441,16 +441,16 @@ Partial Friend NotInheritable Class clsDbACCOUNT
                 ' TrimStart drops every leading '@', so "@@X" becomes column [X] while the
                 ' placeholder keeps "@@X". The text between the brackets goes into the SQL
                 ' unchanged.
-                strList.Add("[" & spParameter.ParameterName.TrimStart(New Char() {"@"c}) & "] = " & spParameter.ParameterName)
+                If spParameter.ParameterName <> "@RECNUM" Then strList.Add("[" & spParameter.ParameterName.TrimStart(New Char() {"@"c}) & "] = " & spParameter.ParameterName)
 
             Next spParameter
 
-            ' With no parameters the statement ends at "SET " and SQL Server rejects it. If the
+            ' With no parameters the SET list is empty and SQL Server rejects it. If the
             ' same name appears twice, the column is assigned twice in one SET and SQL Server
             ' rejects that too. Either error reaches the caller wrapped in an
             ' ApplicationException.
             strSQL = ("UPDATE [ACCOUNT] SET " & _
-                      Join(strList.ToArray(), ", "))
+                      Join(strList.ToArray(), ", ") & " WHERE [RECNUM] = @RECNUM")
 
             Using cmdUpdate As New SqlCommand(strSQL, scConnection)
 

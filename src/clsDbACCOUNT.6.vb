@@ -287,9 +287,9 @@ Partial Friend NotInheritable Class clsDbACCOUNT
 
         ' Local objects
         Dim lstSetFields As New List(Of String)
-        ' Columns appear in the SET list in argument order. With no parameters the text ends after
-        ' "SET " and the server rejects it. A repeated parameter name repeats a column and also
-        ' fails when executed.
+        ' Columns appear in the SET list in argument order; @RECNUM picks the row. With no
+        ' parameters the SET list is empty and the server rejects it. A repeated parameter name
+        ' repeats a column and also fails when executed.
         Dim strUpdate As String
 
         ' ThreadAbortException is rethrown unchanged. Every other failure, including the name
@@ -304,11 +304,11 @@ Partial Friend NotInheritable Class clsDbACCOUNT
                 ' TrimStart removes every leading "@", so "@@CODE" would still give "[CODE] =
                 ' @@CODE". The column name is taken straight from the parameter name, so it must
                 ' match a real ACCOUNT column.
-                lstSetFields.Add("[" & pmTemp.ParameterName.TrimStart("@"c) & "] = " & pmTemp.ParameterName)
+                If pmTemp.ParameterName <> "@RECNUM" Then lstSetFields.Add("[" & pmTemp.ParameterName.TrimStart("@"c) & "] = " & pmTemp.ParameterName)
             Next
 
             ' Create SQL UPDATE query
-            strUpdate = "UPDATE [ACCOUNT] SET " & String.Join(", ", lstSetFields.ToArray) & ""
+            strUpdate = "UPDATE [ACCOUNT] SET " & String.Join(", ", lstSetFields.ToArray) & " WHERE [RECNUM] = @RECNUM"
 
             ' Create command for retrieving data
             Using scCommand As New SqlCommand(strUpdate, scConnection, stTransaction)

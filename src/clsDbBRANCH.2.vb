@@ -136,8 +136,8 @@ Partial Friend NotInheritable Class clsDbBRANCH
 		, ByVal ParamArray aspParams() As SqlParameter _
 	)
 		' Each parameter name without its '@' is used as the column name, e.g. @SUBURB gives
-		' "[SUBURB] = @SUBURB". There is no WHERE clause here either, so every row gets the listed
-		' values.
+		' "[SUBURB] = @SUBURB". @RECNUM picks the row, as in the full-record update, and is not
+		' itself set.
 		Dim strSQL As String
 		Dim asFields As New List(Of String)
 
@@ -147,11 +147,11 @@ Partial Friend NotInheritable Class clsDbBRANCH
 				' A name without the leading '@' is rejected before any SQL is built. The catch
 				' below then wraps this ApplicationException in another one.
 				If Not spParam.ParameterName.StartsWith("@") Then Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & spParam.ParameterName)
-				asFields.Add("[" & spParam.ParameterName.TrimStart("@"c) & "] = " & spParam.ParameterName)
+				If spParam.ParameterName <> "@RECNUM" Then asFields.Add("[" & spParam.ParameterName.TrimStart("@"c) & "] = " & spParam.ParameterName)
 			Next
 
 			' Build strSQL statement
-			strSQL = "UPDATE [BRANCH] SET " & String.Join(", ", asFields.ToArray) & ""
+			strSQL = "UPDATE [BRANCH] SET " & String.Join(", ", asFields.ToArray) & " WHERE [RECNUM] = @RECNUM"
 
             ' The caller's SqlParameter objects are attached to this command. A SqlParameter can
             ' belong to only one parameter collection, so callers need fresh objects for each

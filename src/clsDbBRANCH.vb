@@ -248,8 +248,9 @@ Partial Friend NotInheritable Class clsDbBRANCH
 	''' </summary>
 	Friend Shared Sub Update(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter)
 		' Only the columns named by the passed parameters are set. Each name without its '@'
-		' becomes the column. For example, parameters "@PHONE" and "@FAX" give "UPDATE [BRANCH]
-		' SET [PHONE] = @PHONE, [FAX] = @FAX".
+		' becomes the column, and @RECNUM picks the row. For example, parameters "@PHONE", "@FAX"
+		' and "@RECNUM" give "UPDATE [BRANCH] SET [PHONE] = @PHONE, [FAX] = @FAX WHERE [RECNUM] =
+		' @RECNUM".
 		Dim strSQL As String
 		Dim alWhereClauses As New List(Of String)
 
@@ -262,11 +263,11 @@ Partial Friend NotInheritable Class clsDbBRANCH
 				' TrimStart removes every leading '@', and the rest goes between brackets
 				' unchanged. What is left must name a BRANCH column, or the server rejects the
 				' statement.
-				alWhereClauses.Add("[" & sp.ParameterName.TrimStart("@".ToCharArray) & "] = " & sp.ParameterName)
+				If sp.ParameterName <> "@RECNUM" Then alWhereClauses.Add("[" & sp.ParameterName.TrimStart("@".ToCharArray) & "] = " & sp.ParameterName)
 			Next
-			' With no parameters the statement ends at "SET ", and the server rejects it. The
+			' With no parameters the SET list is empty, and the server rejects it. The
 			' caller gets that rejection as the wrapped exception.
-			strSQL = "UPDATE [BRANCH] SET " & String.Join(", ", alWhereClauses.ToArray) & ""
+			strSQL = "UPDATE [BRANCH] SET " & String.Join(", ", alWhereClauses.ToArray) & " WHERE [RECNUM] = @RECNUM"
 			Using scConnection As New SqlConnection(g_strConnectionString)
 				scConnection.Open()
 				Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -358,10 +359,10 @@ Partial Friend NotInheritable Class clsDbBRANCH
 				' The Catch below rewraps this rejection, so the caller sees it inside the outer
 				' "clsDbBRANCH.Update" message.
 				If Not sp.ParameterName.StartsWith("@") Then Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
-				alWhereClauses.Add("[" & sp.ParameterName.TrimStart("@".ToCharArray) & "] = " & sp.ParameterName)
+				If sp.ParameterName <> "@RECNUM" Then alWhereClauses.Add("[" & sp.ParameterName.TrimStart("@".ToCharArray) & "] = " & sp.ParameterName)
 			Next
-			' An empty parameter list produces "UPDATE [BRANCH] SET ", which the server rejects.
-			strSQL = "UPDATE [BRANCH] SET " & String.Join(", ", alWhereClauses.ToArray) & ""
+			' An empty parameter list leaves the SET list empty, which the server rejects.
+			strSQL = "UPDATE [BRANCH] SET " & String.Join(", ", alWhereClauses.ToArray) & " WHERE [RECNUM] = @RECNUM"
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 				' The caller's parameter objects are used as they are. A parameter already held by
 				' another command's collection is refused, so each call needs parameters that

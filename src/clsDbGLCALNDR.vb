@@ -228,7 +228,7 @@ Friend NotInheritable Class clsDbGLCALNDR
 	
 	''' <summary>
 	''' Builds the SET list from the parameters: each parameter names one column and assigns it its
-	''' own value. None of the parameters is used as a filter.
+	''' own value, except @RECNUM, which picks the row.
 	''' </summary>
 	Friend Shared Sub Update(ParamArray aspParams As System.Data.SqlClient.SqlParameter())
 
@@ -245,12 +245,12 @@ Friend NotInheritable Class clsDbGLCALNDR
 				
 				' TrimStart removes only leading '@' characters. Example: "@CLOSED" gives
 				' "[CLOSED] = @CLOSED".
-				lsColumns.Add("[" + parameter.ParameterName.TrimStart("@"c) + "] = " + parameter.ParameterName)
+				If parameter.ParameterName <> "@RECNUM" Then lsColumns.Add("[" + parameter.ParameterName.TrimStart("@"c) + "] = " + parameter.ParameterName)
 			Next
 
 			' With no parameters the SET list is empty and the server rejects the statement. That
 			' rejection reaches the caller as the wrapped ApplicationException.
-			strSql = "UPDATE [GLCALNDR] SET " + String.Join(", ", lsColumns.ToArray()) + ""
+			strSql = "UPDATE [GLCALNDR] SET " + String.Join(", ", lsColumns.ToArray()) + " WHERE [RECNUM] = @RECNUM"
 
 			Using scConnection As New System.Data.SqlClient.SqlConnection(g_strConnectionString)
 				scConnection.Open()
@@ -334,12 +334,12 @@ Friend NotInheritable Class clsDbGLCALNDR
 				End If
 				
 				' The column name is the parameter name without its leading '@'.
-				lsColumns.Add("[" + parameter.ParameterName.TrimStart("@"c) + "] = " + parameter.ParameterName)
+				If parameter.ParameterName <> "@RECNUM" Then lsColumns.Add("[" + parameter.ParameterName.TrimStart("@"c) + "] = " + parameter.ParameterName)
 			Next
 
-			' An empty parameter list leaves SET with nothing after it, and the server rejects the
+			' An empty parameter list leaves the SET list empty, and the server rejects the
 			' statement.
-			strSql = "UPDATE [GLCALNDR] SET " + String.Join(", ", lsColumns.ToArray()) + ""
+			strSql = "UPDATE [GLCALNDR] SET " + String.Join(", ", lsColumns.ToArray()) + " WHERE [RECNUM] = @RECNUM"
 
 			Using scCommand As New System.Data.SqlClient.SqlCommand(strSql, scConnection)
 				scCommand.Parameters.AddRange(aspParams)
@@ -414,10 +414,10 @@ Friend NotInheritable Class clsDbGLCALNDR
 				End If
 				
 				' Example: "@DAYS_FOR_PERIOD" becomes "[DAYS_FOR_PERIOD] = @DAYS_FOR_PERIOD".
-				lsColumns.Add("[" + parameter.ParameterName.TrimStart("@"c) + "] = " + parameter.ParameterName)
+				If parameter.ParameterName <> "@RECNUM" Then lsColumns.Add("[" + parameter.ParameterName.TrimStart("@"c) + "] = " + parameter.ParameterName)
 			Next
 
-			strSql = "UPDATE [GLCALNDR] SET " + String.Join(", ", lsColumns.ToArray()) + ""
+			strSql = "UPDATE [GLCALNDR] SET " + String.Join(", ", lsColumns.ToArray()) + " WHERE [RECNUM] = @RECNUM"
 
 			Using scCommand As New System.Data.SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 				scCommand.Parameters.AddRange(aspParams)

@@ -208,12 +208,12 @@ Partial Friend NotInheritable Class clsDbPRODDTL
                 Else
                     ' Example: "@QTY_ON_HAND" gives "[QTY_ON_HAND] = @QTY_ON_HAND". TrimStart
                     ' removes every leading '@', not just the first.
-                    strParamNames.Add("[" & P.ParameterName.TrimStart(New Char() {"@"c}) & "] = " & P.ParameterName)
+                    If P.ParameterName <> "@RECNUM" Then strParamNames.Add("[" & P.ParameterName.TrimStart(New Char() {"@"c}) & "] = " & P.ParameterName)
                 End If
             Next
-            ' With no parameters the text ends at "SET " and the server rejects it as a syntax
+            ' With no parameters the SET list is empty and the server rejects it as a syntax
             ' error, which surfaces as the wrapped ApplicationException.
-            strSQL = "UPDATE [PRODDTL] SET " & String.Join(", ", strParamNames.ToArray) & ""
+            strSQL = "UPDATE [PRODDTL] SET " & String.Join(", ", strParamNames.ToArray) & " WHERE [RECNUM] = @RECNUM"
 
             ' Opens a connection of its own for this statement only, as the fixed-column overload
             ' does.
@@ -419,11 +419,11 @@ Partial Friend NotInheritable Class clsDbPRODDTL
                 If Not P.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & P.ParameterName)
                 Else
-                    strParamNames.Add("[" & P.ParameterName.TrimStart(New Char() {"@"c}) & "] = " & P.ParameterName)
+                    If P.ParameterName <> "@RECNUM" Then strParamNames.Add("[" & P.ParameterName.TrimStart(New Char() {"@"c}) & "] = " & P.ParameterName)
                 End If
             Next
-            ' An empty parameter list leaves the text ending at "SET ", which the server rejects.
-            strSQL = "UPDATE [PRODDTL] SET " & String.Join(", ", strParamNames.ToArray) & ""
+            ' An empty parameter list leaves the SET list empty, which the server rejects.
+            strSQL = "UPDATE [PRODDTL] SET " & String.Join(", ", strParamNames.ToArray) & " WHERE [RECNUM] = @RECNUM"
             ' No transaction is assigned to the command, so a pending SqlTransaction on the
             ' caller's connection makes execution fail.
             Using CM As New SqlCommand(strSQL, scConnection)

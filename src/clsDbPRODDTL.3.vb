@@ -192,12 +192,12 @@ Partial Friend NotInheritable Class clsDbPRODDTL
 
                 ' TrimStart removes only leading "@" characters, so the rest of the name is used
                 ' as the column.
-                aslstAssignments.Add("[" & spParam.ParameterName.TrimStart("@"c) & "] = " & spParam.ParameterName)
+                If spParam.ParameterName <> "@RECNUM" Then aslstAssignments.Add("[" & spParam.ParameterName.TrimStart("@"c) & "] = " & spParam.ParameterName)
             Next
 
-            ' With no parameters the statement ends right after SET and the server rejects it.
+            ' With no parameters the SET list is empty and the server rejects it.
             ' That error also comes back wrapped.
-            strSQL = "UPDATE [PRODDTL] SET " & String.Join(", ", aslstAssignments.ToArray()) & ""
+            strSQL = "UPDATE [PRODDTL] SET " & String.Join(", ", aslstAssignments.ToArray()) & " WHERE [RECNUM] = @RECNUM"
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 ' The caller's parameter objects are attached directly. A parameter already used

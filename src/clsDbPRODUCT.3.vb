@@ -31,12 +31,12 @@ Partial Friend NotInheritable Class clsDbPRODUCT
                 ' The column name is the parameter name without its leading "@", so each name
                 ' must match a PRODUCT column. The brackets let reserved words be used as
                 ' column names; for example, "@DESC" gives "[DESC] = @DESC".
-                astrClauses.Add("[" & spParam.ParameterName.TrimStart("@"c) & "] = " & spParam.ParameterName)
+                If spParam.ParameterName <> "@RECNUM" Then astrClauses.Add("[" & spParam.ParameterName.TrimStart("@"c) & "] = " & spParam.ParameterName)
             Next
 
             ' With no parameters the SET list is empty, so the server rejects the statement
             ' and the error reaches the caller as an ApplicationException.
-            strSQL = "UPDATE [PRODUCT] SET " & String.Join(", ", astrClauses.ToArray()) & ""
+            strSQL = "UPDATE [PRODUCT] SET " & String.Join(", ", astrClauses.ToArray()) & " WHERE [RECNUM] = @RECNUM"
 
             Using scConnection As New SqlConnection(g_strConnectionString)
 
@@ -323,12 +323,12 @@ Partial Friend NotInheritable Class clsDbPRODUCT
         Try
             For Each spParam As SqlParameter In aspParams
                 If (Not spParam.ParameterName.StartsWith("@")) Then Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & spParam.ParameterName)
-                astrClauses.Add("[" & spParam.ParameterName.TrimStart("@"c) & "] = " & spParam.ParameterName)
+                If spParam.ParameterName <> "@RECNUM" Then astrClauses.Add("[" & spParam.ParameterName.TrimStart("@"c) & "] = " & spParam.ParameterName)
             Next
 
             ' An empty aspParams gives an empty SET list here too, and that failure is wrapped
             ' below.
-            strSQL = "UPDATE [PRODUCT] SET " & String.Join(", ", astrClauses.ToArray()) & ""
+            strSQL = "UPDATE [PRODUCT] SET " & String.Join(", ", astrClauses.ToArray()) & " WHERE [RECNUM] = @RECNUM"
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 ' A SqlParameter can belong to only one command's collection at a time, so the

@@ -274,15 +274,16 @@ Partial Friend NotInheritable Class clsDbPRODUCT
 				If (Not spParam.ParameterName.StartsWith("@")) Then
 					Throw New ApplicationException("Parameter name missing leading '@'. " & "Parameter: " & spParam.ParameterName)
 				Else
-					' For example, a parameter "@BRAND" adds "[BRAND] = @BRAND", and "@BRAND" then
-					' "@ID" give "UPDATE [PRODUCT] SET [BRAND] = @BRAND, [ID] = @ID".
-					strSqlSetList.Add("[" & spParam.ParameterName.TrimStart(New [Char]() {"@"c}) & "] = " & spParam.ParameterName)
+					' For example, a parameter "@BRAND" adds "[BRAND] = @BRAND", and "@BRAND", "@ID"
+					' and "@RECNUM" give "UPDATE [PRODUCT] SET [BRAND] = @BRAND, [ID] = @ID WHERE [RECNUM]
+					' = @RECNUM".
+					If spParam.ParameterName <> "@RECNUM" Then strSqlSetList.Add("[" & spParam.ParameterName.TrimStart(New [Char]() {"@"c}) & "] = " & spParam.ParameterName)
 				End If
 			Next
 
 			' With no parameters the SET list is empty, the statement is not valid SQL, and the
 			' server error comes back wrapped in an ApplicationException.
-			Dim strSqlStatement As String = "UPDATE [PRODUCT] SET " & String.Join(", ", strSqlSetList.ToArray()) & ""
+			Dim strSqlStatement As String = "UPDATE [PRODUCT] SET " & String.Join(", ", strSqlSetList.ToArray()) & " WHERE [RECNUM] = @RECNUM"
 
 			Using cmdCommand As New SqlClient.SqlCommand(strSqlStatement, scConnection, stTransaction)
 				' The same parameter objects are attached to this command, so their Value and

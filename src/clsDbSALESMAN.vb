@@ -226,9 +226,10 @@ Partial Friend NotInheritable Class clsDbSALESMAN
         Dim aList As New List(Of String)
 
         ' Builds one SET item per parameter, taking the column name from the parameter name
-        ' without its leading '@'. For @CODE and @NAME the text is "UPDATE [SALESMAN] SET [CODE] =
-        ' @CODE, [NAME] = @NAME". With no parameters the text ends after SET, so the server
-        ' rejects it and the error comes back wrapped as an ApplicationException.
+        ' without its leading '@'; @RECNUM picks the row. For @CODE, @NAME and @RECNUM the text is
+        ' "UPDATE [SALESMAN] SET [CODE] = @CODE, [NAME] = @NAME WHERE [RECNUM] = @RECNUM". With
+        ' no parameters the SET list is empty, so the server rejects it and the error comes back
+        ' wrapped as an ApplicationException.
         Try
             ' Loop thru each SqlParameter and generate SQL command
             For Each scParam As SqlParameter In aspParams
@@ -238,11 +239,11 @@ Partial Friend NotInheritable Class clsDbSALESMAN
                 If (Not scParam.ParameterName.StartsWith("@")) Then Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & scParam.ParameterName)
 
                 ' Add - [field_name] = @Param_Name
-                aList.Add("[" & scParam.ParameterName.TrimStart(New Char() {"@"c}) & "] = " & scParam.ParameterName)
+                If scParam.ParameterName <> "@RECNUM" Then aList.Add("[" & scParam.ParameterName.TrimStart(New Char() {"@"c}) & "] = " & scParam.ParameterName)
             Next
 
             ' Add command sql and execute command
-            strSQL = "UPDATE [SALESMAN] SET " & String.Join(", ", aList.ToArray) & ""
+            strSQL = "UPDATE [SALESMAN] SET " & String.Join(", ", aList.ToArray) & " WHERE [RECNUM] = @RECNUM"
 
             ' Opens its own connection for each call, apart from any transaction the caller holds.
             Using scConnection As New SqlConnection(g_strConnectionString)
@@ -322,11 +323,11 @@ Partial Friend NotInheritable Class clsDbSALESMAN
                 If (Not scParam.ParameterName.StartsWith("@")) Then Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & scParam.ParameterName)
 
                 ' Add - [field_name] = @Param_Name
-                aList.Add("[" & scParam.ParameterName.TrimStart(New Char() {"@"c}) & "] = " & scParam.ParameterName)
+                If scParam.ParameterName <> "@RECNUM" Then aList.Add("[" & scParam.ParameterName.TrimStart(New Char() {"@"c}) & "] = " & scParam.ParameterName)
             Next
 
             ' Add command sql and execute command
-            strSQL = "UPDATE [SALESMAN] SET " & String.Join(", ", aList.ToArray) & ""
+            strSQL = "UPDATE [SALESMAN] SET " & String.Join(", ", aList.ToArray) & " WHERE [RECNUM] = @RECNUM"
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 ' The same single-collection rule for SqlParameter applies here. No transaction is

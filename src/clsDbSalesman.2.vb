@@ -133,11 +133,11 @@ Partial Friend NotInheritable Class clsDbSALESMAN
                 End If
                 ' The column name goes into the SQL text as is and only the value is sent as a
                 ' parameter, so the name must be a plain column name.
-                strFields.Add("[" & spParam.ParameterName.TrimStart("@"c) & "] = " & spParam.ParameterName)
+                If spParam.ParameterName <> "@RECNUM" Then strFields.Add("[" & spParam.ParameterName.TrimStart("@"c) & "] = " & spParam.ParameterName)
             Next
             ' With no parameters the SET list is empty and the statement fails at the server; that
             ' failure reaches the caller as an ApplicationException.
-            strSQL = "UPDATE [SALESMAN] SET " & String.Join(", ", strFields.ToArray()) & ""
+            strSQL = "UPDATE [SALESMAN] SET " & String.Join(", ", strFields.ToArray()) & " WHERE [RECNUM] = @RECNUM"
 
             'Setup command and parameters
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)

@@ -593,7 +593,7 @@ Partial Friend NotInheritable Class clsDbTRANSH
         ' Builds the SET list from the parameters' names and binds those same objects as values.
         ' Each name must therefore be "@" followed by an exact TRANSH column name, and each
         ' value's type is whatever the caller set on the parameter. With no parameters the
-        ' statement ends at "SET ", the server rejects it, and the caller gets the wrapped
+        ' SET list is empty, the server rejects it, and the caller gets the wrapped
         ' ApplicationException below.
         Dim strSQL As String
         ' Holds one "[column] = @name" entry per parameter, in the order the parameters were
@@ -615,13 +615,11 @@ Partial Friend NotInheritable Class clsDbTRANSH
                 ' Each name loses its leading '@' to become the column and keeps it as the
                 ' placeholder, so "@NOTES" yields "[NOTES] = @NOTES". If the same name is passed
                 ' twice, one column gets two SETs, and SQL Server rejects the statement.
-                strSets.Add("[" & parm.ParameterName.TrimStart("@"c) & "] = " & parm.ParameterName)
+                If parm.ParameterName <> "@RECNUM" Then strSets.Add("[" & parm.ParameterName.TrimStart("@"c) & "] = " & parm.ParameterName)
             Next
             ' Assign to the UPDATE command
-            strSQL = "UPDATE [TRANSH] SET " & String.Join(", ", strSets.ToArray) & ""
-            ' The statement built above has no WHERE clause, so every row in TRANSH receives the
-            ' supplied values. To change one record, use the other Update overload, which filters
-            ' on RECNUM.
+            strSQL = "UPDATE [TRANSH] SET " & String.Join(", ", strSets.ToArray) & " WHERE [RECNUM] = @RECNUM"
+            ' @RECNUM picks the row, as in the other Update overload, and is not itself set.
             Using cnDb As New SqlConnection(g_strConnectionString)
                 ' Open connection to the database
                 cnDb.Open()

@@ -340,12 +340,12 @@ Partial Friend NotInheritable Class clsDbTRANSH
 				' brackets so keyword names such as DESC still work; "@AMOUNT" yields "[AMOUNT] =
 				' @AMOUNT". TrimStart removes every leading '@', so "@@AMOUNT" would also target
 				' [AMOUNT] while its placeholder stays "@@AMOUNT".
-				aColumns.Add("[" & spThis.ParameterName.TrimStart(New Char(){"@"c}) & "] = " & spThis.ParameterName)
+				If spThis.ParameterName <> "@RECNUM" Then aColumns.Add("[" & spThis.ParameterName.TrimStart(New Char(){"@"c}) & "] = " & spThis.ParameterName)
 			Next			
 			' With no parameters the SET list is empty and the server rejects the statement. A
 			' name given twice repeats its column in the SET list, which the server also rejects.
 			' Both reach the caller as ApplicationException.
-			Dim strSQL As String = "UPDATE [TRANSH] SET " & String.Join(", ", aColumns.ToArray()) & ""
+			Dim strSQL As String = "UPDATE [TRANSH] SET " & String.Join(", ", aColumns.ToArray()) & " WHERE [RECNUM] = @RECNUM"
 			Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
 				' The caller's own SqlParameter objects are added to this command. A SqlParameter
 				' can belong to only one parameter collection, so the same instances cannot be

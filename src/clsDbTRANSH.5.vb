@@ -461,8 +461,9 @@ Partial Friend NotInheritable Class clsDbTRANSH
 	Friend Shared Sub Update(scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams As SqlParameter())
 		' Builds the SET list from the parameters supplied, so only the named columns change. Each
 		' parameter name, minus its leading '@', must be an existing TRANSH column, because the
-		' name is written into the SQL text as given. For example, "@AMOUNT" and "@BALANCE"
-		' produce "UPDATE [TRANSH] SET [AMOUNT] = @AMOUNT, [BALANCE] = @BALANCE".
+		' name is written into the SQL text as given. For example, "@AMOUNT", "@BALANCE" and
+		' "@RECNUM" produce "UPDATE [TRANSH] SET [AMOUNT] = @AMOUNT, [BALANCE] = @BALANCE WHERE
+		' [RECNUM] = @RECNUM".
 		Dim strSql As String
 		Dim lstFields As New List(Of String)
 		
@@ -478,15 +479,15 @@ Partial Friend NotInheritable Class clsDbTRANSH
 				End If
 				' A repeated parameter name puts the same column twice in the SET list, which SQL
 				' Server rejects.
-				lstFields.Add("[" & spThis.ParameterName.TrimStart("@"c) & "] = " & spThis.ParameterName)
+				If spThis.ParameterName <> "@RECNUM" Then lstFields.Add("[" & spThis.ParameterName.TrimStart("@"c) & "] = " & spThis.ParameterName)
 			Next
-			' With no parameters the statement ends at "SET ", and SQL Server fails it as a syntax
+			' With no parameters the SET list is empty, and SQL Server fails it as a syntax
 			' error. The parameter objects are added to this command's collection as they are. A
 			' SqlParameter that already belongs to another SqlParameterCollection, including one
 			' from an earlier call, throws ArgumentException, so callers need new SqlParameter
 			' instances for each call.
 			strSql = "UPDATE [TRANSH] " & _
-				"SET " & String.Join(", ", lstFields.ToArray) & ""
+				"SET " & String.Join(", ", lstFields.ToArray) & " WHERE [RECNUM] = @RECNUM"
 			
 			'Create command
 			Using scmUpdate As New SqlCommand(strSql, scConnection, stTransaction)

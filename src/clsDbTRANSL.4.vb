@@ -347,14 +347,15 @@ Partial Friend NotInheritable Class clsDbTRANSL
                 ' Each parameter gives one assignment, e.g. "@QTY" gives "[QTY] = @QTY". TrimStart
                 ' removes every leading '@', so "@@QTY" would give "[QTY] = @@QTY". The brackets
                 ' allow column names that are reserved words, such as DESC, TYPE and POSITION.
-                aliFldParams.Add("[" & spParam.ParameterName.TrimStart("@"c) & "] = " & spParam.ParameterName)
+                If spParam.ParameterName <> "@RECNUM" Then aliFldParams.Add("[" & spParam.ParameterName.TrimStart("@"c) & "] = " & spParam.ParameterName)
             Next spParam
 
-            ' For the parameters ("@QTY", 2) and ("@AMOUNT", 50) the text is "UPDATE [TRANSL] SET
-            ' [QTY] = @QTY, [AMOUNT] = @AMOUNT". Columns not passed keep their stored values. With
+            ' For the parameters ("@QTY", 2), ("@AMOUNT", 50) and ("@RECNUM", 7) the text is "UPDATE
+            ' [TRANSL] SET [QTY] = @QTY, [AMOUNT] = @AMOUNT WHERE [RECNUM] = @RECNUM". Columns not
+            ' passed keep their stored values. With
             ' no parameters the SET list is empty, the server rejects the statement, and the error
             ' comes back as an ApplicationException.
-            strSQL = "UPDATE [TRANSL] SET " & String.Join(", ", aliFldParams.ToArray) & ""
+            strSQL = "UPDATE [TRANSL] SET " & String.Join(", ", aliFldParams.ToArray) & " WHERE [RECNUM] = @RECNUM"
 
             Using csCn As New SqlClient.SqlConnection(g_strConnectionString)
                 csCn.Open()

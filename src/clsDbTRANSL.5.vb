@@ -244,9 +244,9 @@ Partial Friend NotInheritable Class clsDbTRANSL
                 If Not sp.ParameterName.StartsWith("@") Then Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
                 ' Example: a parameter named "@QTY" yields "[QTY] = @QTY". TrimStart removes every
                 ' leading '@', so "@@QTY" would yield "[QTY] = @@QTY".
-                aUpdateColumns.Add("[" & sp.ParameterName.TrimStart("@"c) & "] = " & sp.ParameterName)
+                If sp.ParameterName <> "@RECNUM" Then aUpdateColumns.Add("[" & sp.ParameterName.TrimStart("@"c) & "] = " & sp.ParameterName)
             Next
-            strSql = "UPDATE [TRANSL] SET " & String.Join(", ", aUpdateColumns.ToArray) & ""
+            strSql = "UPDATE [TRANSL] SET " & String.Join(", ", aUpdateColumns.ToArray) & " WHERE [RECNUM] = @RECNUM"
 
             Using cmCommand As New SqlCommand(strSql, scConnection)
                 ' The same SqlParameter objects are added, not copies. A parameter that already

@@ -241,11 +241,11 @@ Partial Friend NotInheritable Class clsDbTRANSL
                 ' callers see it behind the "Error updating record" prefix. A Nothing entry also
                 ' fails here, as a wrapped NullReferenceException.
                 If Not spSqlParam.ParameterName.StartsWith("@") Then Throw New System.ApplicationException("Parameter name missing leading '@'. Parameter: " & spSqlParam.ParameterName)
-                strSqlParts.Add("[" & spSqlParam.ParameterName.TrimStart("@"c) & "] = " & spSqlParam.ParameterName)
+                If spSqlParam.ParameterName <> "@RECNUM" Then strSqlParts.Add("[" & spSqlParam.ParameterName.TrimStart("@"c) & "] = " & spSqlParam.ParameterName)
             Next
-            ' With no parameters the text ends after SET and the server rejects it. A name given
+            ' With no parameters the SET list is empty and the server rejects it. A name given
             ' twice also fails, because a column may appear only once in a SET list.
-            strSqlString = "UPDATE [TRANSL] SET " & String.Join(", ", strSqlParts.ToArray) & ""
+            strSqlString = "UPDATE [TRANSL] SET " & String.Join(", ", strSqlParts.ToArray) & " WHERE [RECNUM] = @RECNUM"
 
             Using scCommand As New SqlCommand(strSqlString, scConnection, stTransaction)
 
