@@ -805,7 +805,7 @@ Partial Friend NotInheritable Class clsDbTRANSH
         End Try
     End Sub
 
-    Friend Shared Sub UpdateSavedInvoice(ByVal intID As Integer, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Shared Sub UpdateSavedInvoice(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal intID As Integer, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         Dim strSql As String
         Dim astrColumnEqualsParameter As New List(Of String)
 
@@ -829,25 +829,18 @@ Partial Friend NotInheritable Class clsDbTRANSH
                      Join(astrColumnEqualsParameter.ToArray, ", ") & _
                      " WHERE ID=@ID"
 
-            ' This opens its own connection with no transaction, so the update commits at once and
-            ' is not part of any transaction a caller holds on another connection.
-            Using scConnection As New SqlClient.SqlConnection(g_strConnectionString)
-                scConnection.Open()
+            ' This runs in the caller's transaction, so it is rolled back with the rest of it.
+            Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
+                scCommand.Parameters.Add("@ID", SqlDbType.Int).Value = intID
+                ' "@ID" is already added above, so callers must not pass a parameter named
+                ' "@ID" or the command holds that name twice. A SqlParameter can sit in only
+                ' one parameter collection at a time, so passing one that still belongs to
+                ' another command makes AddRange throw.
+                scCommand.Parameters.AddRange(aspParams)
 
-                Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
-                    scCommand.Parameters.Add("@ID", SqlDbType.Int).Value = intID
-                    ' "@ID" is already added above, so callers must not pass a parameter named
-                    ' "@ID" or the command holds that name twice. A SqlParameter can sit in only
-                    ' one parameter collection at a time, so passing one that still belongs to
-                    ' another command makes AddRange throw.
-                    scCommand.Parameters.AddRange(aspParams)
-
-                    ' The affected-row count is ignored. An ID that matches no row completes
-                    ' without error, and an ID on several rows updates them all.
-                    scCommand.ExecuteNonQuery()
-                End Using
-
-                scConnection.Close()
+                ' The affected-row count is ignored. An ID that matches no row completes
+                ' without error, and an ID on several rows updates them all.
+                scCommand.ExecuteNonQuery()
             End Using
         Catch ex As Exception
             Throw New ApplicationException("clsDbTRANSH.UpdateSavedInvoice: Error updating record in table ""TRANSH"": " & ex.Message, ex)

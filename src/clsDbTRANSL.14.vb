@@ -278,6 +278,12 @@ Partial Friend NotInheritable Class clsDbTRANSL
     ''' <summary>
     ''' Updates one or more field values of a single record in table "TRANSL".
     ''' </summary>
+    ''' <param name="scConnection">
+    ''' An open SqlConnection object to use for the database command.
+    ''' </param>
+    ''' <param name="stTransaction">
+    ''' An open SqlTransaction object to use for the database command.
+    ''' </param>
     ''' <param name="intID">
     ''' The value used to identify the row to update (Primary Key).
     ''' </param>
@@ -286,7 +292,7 @@ Partial Friend NotInheritable Class clsDbTRANSL
     ''' </param>
     ''' <exception cref="System.ApplicationException">Parameter name missing leading '@'.</exception>
     ''' <exception cref="System.ApplicationException">Error updating record in table.</exception>
-    Friend Shared Sub UpdateSavedInvoiceDetails(ByVal intID As Int32, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Shared Sub UpdateSavedInvoiceDetails(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal intID As Int32, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         Dim strSQL As String
         Dim lstSetFields As New List(Of String)
         Try
@@ -300,19 +306,14 @@ Partial Friend NotInheritable Class clsDbTRANSL
             strSQL = "UPDATE [TRANSL] " & _
                         "SET " & String.Join(", ", lstSetFields.ToArray) & " " & _
                         "WHERE ID=@ID"
-            ' This opens its own connection without a transaction, so the update commits at once
-            ' and is not rolled back with any transaction the caller holds.
-            Using cnCon As New SqlClient.SqlConnection(g_strConnectionString)
-                cnCon.Open()
-                Using scCommand As New SqlClient.SqlCommand(strSQL, cnCon)
-                    scCommand.Parameters.Add("@ID", SqlDbType.Int).Value = intID
-                    ' SqlClient lets a parameter object belong to only one command's collection at
-                    ' a time, so callers pass new SqlParameter objects on each call instead of
-                    ' reusing ones already added to another command.
-                    scCommand.Parameters.AddRange(aspParams)
-                    scCommand.ExecuteNonQuery()
-                End Using
-                cnCon.Close()
+            ' This runs in the caller's transaction, so it is rolled back with the rest of it.
+            Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
+                scCommand.Parameters.Add("@ID", SqlDbType.Int).Value = intID
+                ' SqlClient lets a parameter object belong to only one command's collection at
+                ' a time, so callers pass new SqlParameter objects on each call instead of
+                ' reusing ones already added to another command.
+                scCommand.Parameters.AddRange(aspParams)
+                scCommand.ExecuteNonQuery()
             End Using
         Catch ex As Exception
             Throw New ApplicationException("clsDbTRANSL.UpdateSavedInvoiceDetails: Error updating record in table ""TRANSL"": " & ex.Message, ex)

@@ -332,7 +332,7 @@ Module mdlStartUp
                             p_listSqlParameters.Add(New SqlClient.SqlParameter("@SALES_TAX", p_decProductSalesTax))
                             p_listSqlParameters.Add(New SqlClient.SqlParameter("@STOCKFILE_PRICE", p_decStockFile_RRP))
                             p_listSqlParameters.Add(New SqlClient.SqlParameter("@POSITION", p_intPosition))
-                            clsDbTRANSL.UpdateSavedInvoiceDetails(p_intTransLID, p_listSqlParameters.ToArray)
+                            clsDbTRANSL.UpdateSavedInvoiceDetails(p_cnSql, p_tnSql, p_intTransLID, p_listSqlParameters.ToArray)
                         Else
                             clsDbTRANSL.InsertSavedInvoiceDetails(p_cnSql, p_tnSql _
                                 , p_intCompanyID, p_intBranchID, p_intTransLID, p_intTransHID, p_intProductDetailID _
@@ -377,7 +377,7 @@ Module mdlStartUp
                         p_listSqlParameters.Add(New SqlClient.SqlParameter("@SUBTOTAL", p_decSubTotal))
                         p_listSqlParameters.Add(New SqlClient.SqlParameter("@SALES_TAX", p_decSalesTax))
                         p_listSqlParameters.Add(New SqlClient.SqlParameter("@ROUNDING", p_decRounding))
-                        clsDbTRANSH.UpdateSavedInvoice(p_intTransHID, p_listSqlParameters.ToArray())
+                        clsDbTRANSH.UpdateSavedInvoice(p_cnSql, p_tnSql, p_intTransHID, p_listSqlParameters.ToArray())
                     Else
                         clsDbTRANSH.InsertSavedInvoice(p_cnSql, p_tnSql _
                             , p_intTransHID, p_intAccountID, p_intSalesmanID _

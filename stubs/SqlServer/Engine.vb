@@ -6,7 +6,7 @@
 ' (and DROP TABLE for a CREATE TABLE) into the table __undo, tagged with the transaction. Commit
 ' deletes the session's entries; rollback (also on disconnect, on a pooled connection's reset, and
 ' at start-up for entries left by a crash) runs them newest first. So other sessions' writes
-' (IDSYS, GLSYS, TRANSL, TRANSH from their own connections during the sync's transaction) never
+' (IDSYS and GLSYS from their own connections during the sync's transaction) never
 ' wait and never get rolled back with someone else's transaction, and a rolled-back transaction
 ' leaves nothing but consumed identity values, as in SQL Server. Other sessions see uncommitted
 ' rows (no isolation); an identity value is not handed out again after a rollback.

@@ -52,15 +52,22 @@ Public Class DataAccessTests
         TestDatabase.EnsureStarted()
         Dim strSQL As String = "SELECT [QTY_RESERVED] FROM [PRODDTL] WHERE [PRODUCT_ID] = @PRODUCT_ID AND [BRANCH_ID] = @BRANCH_ID"
         Dim decBefore As Decimal = TestDatabase.Query(strSQL, New SqlParameter("@PRODUCT_ID", 1000), New SqlParameter("@BRANCH_ID", 2)).Rows(0)(0)
+        ' A saved invoice line that a quote sent again updates.
+        TestDatabase.Query("INSERT INTO [TRANSH] ([ID], [AMOUNT]) VALUES (@ID, 10)", New SqlParameter("@ID", 9001))
+        TestDatabase.Query("INSERT INTO [TRANSL] ([ID], [TRANSH_ID], [QTY]) VALUES (@ID, 9001, 3)", New SqlParameter("@ID", 9002))
         Using cn As New SqlConnection(g_strConnectionString)
             cn.Open()
             Using tn As SqlTransaction = cn.BeginTransaction()
                 Dim dr As DataRow = clsDbPRODDTL.GetDataTable(cn, tn, New SqlParameter("@PRODUCT_ID", 1000), New SqlParameter("@BRANCH_ID", 2)).Rows(0)
                 clsDbPRODDTL.UpdateProductDetail(cn, tn, dr("RECNUM"), New SqlParameter("@QTY_RESERVED", decBefore + 50))
+                clsDbTRANSL.UpdateSavedInvoiceDetails(cn, tn, 9002, New SqlParameter("@QTY", 5))
+                clsDbTRANSH.UpdateSavedInvoice(cn, tn, 9001, New SqlParameter("@AMOUNT", 20))
                 tn.Rollback()
             End Using
         End Using
         Assert.Equal(decBefore, CDec(TestDatabase.Query(strSQL, New SqlParameter("@PRODUCT_ID", 1000), New SqlParameter("@BRANCH_ID", 2)).Rows(0)(0)))
+        Assert.Equal(3D, CDec(TestDatabase.Query("SELECT [QTY] FROM [TRANSL] WHERE [ID] = @ID", New SqlParameter("@ID", 9002)).Rows(0)(0)))
+        Assert.Equal(10D, CDec(TestDatabase.Query("SELECT [AMOUNT] FROM [TRANSH] WHERE [ID] = @ID", New SqlParameter("@ID", 9001)).Rows(0)(0)))
     End Sub
 
     <Fact>
